@@ -2358,7 +2358,7 @@ goto_line:
     Public Sub AddText(ByVal sourceFile As String, ByVal outputFile As String, _
       ByVal watermarkText As String, ByVal horiPos As Integer, ByVal vertPos As Integer, _
       Optional ByVal watermarkFontSize As Single = 12, _
-      Optional ByVal watermarkFontColor As iTextSharp.text.Color = Nothing, _
+      Optional ByVal watermarkFontColor As iTextSharp.text.BaseColor = Nothing, _
       Optional ByVal watermarkFontOpacity As Single = 1.0F, _
       Optional ByVal watermarkRotation As Single = 0.0F, _
       Optional ByVal watermarkFont As BaseFont = Nothing)
@@ -2380,7 +2380,7 @@ goto_line:
                 watermarkFont = BaseFont.CreateFont(BaseFont.HELVETICA, BaseFont.CP1252, BaseFont.NOT_EMBEDDED)
             End If
             If watermarkFontColor Is Nothing Then
-                watermarkFontColor = iTextSharp.text.Color.BLACK
+                watermarkFontColor = iTextSharp.text.BaseColor.BLACK
             End If
             graphicState = New PdfGState
             ' Opacity runs from 0, invisible, to 1, opaque, and applies to both the fill and the
@@ -2419,7 +2419,7 @@ goto_line:
         ' caught here and reach the caller. Success means only that targetFile exists afterwards.
         If (FileOperation.IsFileExit(sourceFile)) Then
             ' Puts a red 10-point message centred near the top of each page.
-            AddText(sourceFile, targetFile, addMessage, 105, 292, 10, iTextSharp.text.Color.RED, 1)
+            AddText(sourceFile, targetFile, addMessage, 105, 292, 10, iTextSharp.text.BaseColor.RED, 1)
             If FileOperation.IsFileExit(targetFile) Then
                 Return True
             End If
@@ -2432,7 +2432,7 @@ goto_line:
         If (FileOperation.IsFileExit(sourceFile)) Then
             ' Same checks as the overload above, but with a 16-point message at the given vertical
             ' grid position.
-            AddText(sourceFile, targetFile, addMessage, 105, vertPos, 16, iTextSharp.text.Color.RED, 1)
+            AddText(sourceFile, targetFile, addMessage, 105, vertPos, 16, iTextSharp.text.BaseColor.RED, 1)
             If FileOperation.IsFileExit(targetFile) Then
                 Return True
             End If

@@ -1,5 +1,3 @@
-Imports Library.PublicClass
-Imports Library.AppSetting
 Imports System.Data
 Imports System.Data.SqlClient
 
@@ -194,7 +192,7 @@ Partial Public Module SP
             ' Unlike the string dates in the passport procedures, this is a DateTime holding today
             ' at midnight, so no culture formatting is involved.
             .Add("@CreateOn", SqlDbType.DateTime).Value = Today
-            .Add("@CreateBy", SqlDbType.VarChar).Value = PublicClass.Login.UserID
+            .Add("@CreateBy", SqlDbType.VarChar).Value = Login.UserID
         End With
 
         Return oSQLCmd
@@ -265,7 +263,7 @@ Partial Public Module SP
 
             .Add("@CreateOn", SqlDbType.DateTime).Value = Today
             ' @CreateBy is NVarChar here but VarChar in the other two sales and expense commands.
-            .Add("@CreateBy", SqlDbType.NVarChar).Value = PublicClass.Login.UserID
+            .Add("@CreateBy", SqlDbType.NVarChar).Value = Login.UserID
             .Add("@type", SqlDbType.NVarChar).Value = type
             .Add("@begindate", SqlDbType.NVarChar).Value = begindate
             .Add("@enddate", SqlDbType.NVarChar).Value = enddate
@@ -293,7 +291,7 @@ Partial Public Module SP
             .Add("@amount", SqlDbType.Float).Value = amount
             .Add("@model", SqlDbType.NVarChar).Value = model
             .Add("@CreateOn", SqlDbType.DateTime).Value = Today
-            .Add("@CreateBy", SqlDbType.VarChar).Value = PublicClass.Login.UserID
+            .Add("@CreateBy", SqlDbType.VarChar).Value = Login.UserID
         End With
 
         Return oSQLCmd

@@ -274,7 +274,7 @@ Public Module SP04
     End Function
 
     Public Function SpecialPackMasterApprove(ByVal asPKNum As String _
-                                             , ByVal aoRowVersion _
+                                             , ByVal aoRowVersion As Object _
                                              , ByVal SApproReaCode As String _
                                              ) As SqlClient.SqlCommand
 
@@ -660,7 +660,7 @@ Public Module SP04
 
     '20090430 for TASKID:26 命令說明:SI,TP,MI特殊情況需要post的時候自動更新SD update post by.
     Public Function SIPost(ByVal asSINum As String _
-                           , ByVal aoRowVersion _
+                           , ByVal aoRowVersion As Object _
                            ) As SqlClient.SqlCommand
         SIPost = New SqlClient.SqlCommand
 

@@ -1,0 +1,76 @@
+Public Class DataHelperTests
+
+    <Fact>
+    Public Sub CrossTableSumsPerKeyAndColumn()
+        Dim ldtSource As New DataTable()
+        ldtSource.Columns.Add("Item", GetType(String))
+        ldtSource.Columns.Add("Month", GetType(String))
+        ldtSource.Columns.Add("Qty", GetType(Decimal))
+        ldtSource.Rows.Add("A", "Jan", 5D)
+        ldtSource.Rows.Add("A", "Jan", 3D)
+        ldtSource.Rows.Add("B", "Feb", 2D)
+
+        Dim ldtResult = App.GenerateCrossTable(ldtSource)
+
+        Assert.Equal({"Item", "_Jan", "_Feb"}, ldtResult.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
+        Assert.Equal(8D, ldtResult.Rows.Find("A")("_Jan"))
+        Assert.Equal(0D, ldtResult.Rows.Find("A")("_Feb"))
+        Assert.Equal(0D, ldtResult.Rows.Find("B")("_Jan"))
+        Assert.Equal(2D, ldtResult.Rows.Find("B")("_Feb"))
+        Assert.Null(App.GenerateCrossTable(ldtSource.Clone()))
+    End Sub
+
+    <Fact>
+    Public Sub SigTextListsPagesAndRefusesEmptyRanges()
+        Dim loDV As DataView = Nothing
+        Assert.True(App.ValidateSigText("2, 5-7", loDV))
+        Assert.Equal({2, 5, 6, 7}, loDV.Cast(Of DataRowView).Select(Function(r) CInt(r("Page"))).ToArray())
+
+        Assert.False(App.ValidateSigText("5-5", loDV))
+        Assert.Null(loDV)
+        Assert.False(App.ValidateSigText("3,", loDV))
+    End Sub
+
+    <Fact>
+    Public Sub RoundToGoesHalfAwayFromZero()
+        Assert.Equal(1.3, App.RoundTo(1.25))
+        Assert.Equal(-1.3, App.RoundTo(-1.25))
+        Assert.Equal(2.46, App.RoundTo(2.455, 2), 10)
+    End Sub
+
+    <Fact>
+    Public Sub RowVersionReadsEightBytesBigEndian()
+        Assert.Equal(258L, App.ConvertRowVersionToInt64(New Byte() {0, 0, 0, 0, 0, 0, 1, 2, 9}))
+        Assert.Equal(0L, App.ConvertRowVersionToInt64(New Byte() {1, 2, 3}))
+    End Sub
+
+    <Fact>
+    Public Sub BindingConvertersShapeDatesAndBits()
+        Dim ldtData As New DataTable()
+        ldtData.Columns.Add("Day", GetType(Date))
+        ldtData.Columns.Add("Flag", GetType(Integer))
+        ldtData.Rows.Add(New Date(2026, 3, 4), 0)
+
+        Dim loText As New TextBox With {.BindingContext = New BindingContext()}
+        Dim loDay As New Binding("Text", ldtData, "Day")
+        AddHandler loDay.Format, AddressOf App.ConvertDateToStringHandler
+        loText.DataBindings.Add(loDay)
+        Assert.Equal(New Date(2026, 3, 4).ToShortDateString(), loText.Text)
+
+        ' A NULL bit shows unchecked; the inverted converter shows a 0 bit as checked.
+        ldtData.Rows(0)("Flag") = DBNull.Value
+        Dim loCheck As New CheckBox With {.BindingContext = New BindingContext()}
+        Dim loFlag As New Binding("Checked", ldtData, "Flag")
+        AddHandler loFlag.Format, AddressOf App.ConvertBitToBooleanHandler
+        loCheck.DataBindings.Add(loFlag)
+        Assert.False(loCheck.Checked)
+
+        ldtData.Rows(0)("Flag") = 0
+        Dim loInverted As New CheckBox With {.BindingContext = New BindingContext()}
+        Dim loFlag2 As New Binding("Checked", ldtData, "Flag")
+        AddHandler loFlag2.Format, AddressOf App.ConvertBitToBooleanHandler2
+        loInverted.DataBindings.Add(loFlag2)
+        Assert.True(loInverted.Checked)
+    End Sub
+
+End Class
