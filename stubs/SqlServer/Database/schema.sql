@@ -23,3 +23,37 @@ INSERT INTO UserProfile VALUES
   ('U001', 'HK', 'alice', 'pw1', 'E1001', 'ACC', 'alice@example.test'),
   ('U001', 'SZ', 'alice', 'pw1', 'E1001', 'PRD', 'alice@example.test'),
   ('U002', 'HK', 'bob', 'pw2', 'E1002', 'SAL', 'bob@example.test');
+
+CREATE TABLE SystemPar (SYSP_Code varchar(30) PRIMARY KEY, SYSP_Value nvarchar(200), SYSP_Desc nvarchar(100));
+INSERT INTO SystemPar VALUES
+  ('FAILIQC', 'FIQC', 'Inventory type of stock that failed IQC'),
+  ('RTNSTOCK', 'RTN', 'Inventory type of returned stock'),
+  ('OSHIPPCT', '5', 'Over-shipment percentage');
+
+CREATE TABLE CompanyPar (
+  COPA_CompanyCode varchar(10) NOT NULL, COPA_Code varchar(30) NOT NULL, COPA_EffectiveDate datetime,
+  COPA_Value nvarchar(100), PRIMARY KEY (COPA_CompanyCode, COPA_Code));
+INSERT INTO CompanyPar VALUES
+  ('HK', 'DSQLTIMEOUT', '2020-01-01 00:00:00', '30'),
+  ('HK', 'ESQLTIMEOUT', '2020-01-01 00:00:00', '600'),
+  ('HK', 'WRITEERRORLOG', '2020-01-01 00:00:00', '0'),
+  ('HK', 'MAXMDICHILD', '2020-01-01 00:00:00', '5'),
+  ('SZ', 'DSQLTIMEOUT', '2020-01-01 00:00:00', '45'),
+  ('SZ', 'ESQLTIMEOUT', '2020-01-01 00:00:00', '900'),
+  ('SZ', 'WRITEERRORLOG', '2020-01-01 00:00:00', '0');
+
+-- Message texts: MSGT_Desc_1..3 are English, traditional and simplified Chinese; ` and ~ are
+-- the places of the first and second substitute. Category E error, I information, Q question.
+CREATE TABLE MsgText (
+  MSGT_Code varchar(20) PRIMARY KEY, MSGT_CategoryCode char(1) NOT NULL,
+  MSGT_Desc_1 nvarchar(200), MSGT_Desc_2 nvarchar(200), MSGT_Desc_3 nvarchar(200));
+INSERT INTO MsgText VALUES
+  ('ATTENTION', 'I', 'Attention', '注意', '注意'),
+  ('ERROR', 'I', 'Error', '錯誤', '错误'),
+  ('INFORM', 'I', 'Information', '資訊', '信息'),
+  ('QUESTION', 'I', 'Question', '問題', '问题'),
+  ('CONTADMIN', 'E', 'Please contact the system administrator.', '請聯絡系統管理員。', '请联系系统管理员。'),
+  ('SAVEOK', 'I', 'Record ` saved.', '記錄 ` 已儲存。', '记录 ` 已保存。'),
+  ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
+  ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
+  ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
