@@ -73,4 +73,35 @@ Public Class DataHelperTests
         Assert.True(loInverted.Checked)
     End Sub
 
+    <Fact>
+    Public Sub CriteriaKeepSlotZeroEmptyAndErrorStackRemovesOnlyTheSameError()
+        Dim loFind As New FindCriteria()
+        loFind.Add("CUST_Code", "C01")
+        loFind.Add("CUST_Name", "Acme")
+        Assert.Equal(3, loFind.Criteria.Length)
+        Assert.Null(loFind.Criteria(0))
+        Assert.Equal("CUST_Name", loFind.Criteria(loFind.Count).FieldName)
+        Dim loFilter As New FilterCriteria()
+        loFilter.Add("Qty", 5)
+        Assert.Null(loFilter.Criteria(0))
+        Assert.Equal(5, loFilter.Criteria(1).Value)
+
+        Dim loStack As New ErrorStack()
+        Dim loError As New ErrorStackBase("Required", 3, Nothing)
+        loStack.Add(loError)
+        ' An equal-looking error is another instance: it is not found.
+        Assert.Throws(Of ArgumentException)(Sub() loStack.Remove(New ErrorStackBase("Required", 3, Nothing)))
+        Assert.Same(loError, loStack(0))
+        loStack.Remove(loError)
+        Assert.Equal(0, loStack.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ReportFormatsNumbersAndTheSystemDate()
+        Dim loReport As New Rpt_DateTime()
+        Assert.Equal(Format(1234.5, "#,##0.00"), loReport.FormatNumber("1234.5", "#,##0.00"))
+        Assert.Equal(Today.ToString("MM-dd-yyyy"), loReport.PrintDate)
+        Assert.Throws(Of InvalidCastException)(Function() loReport.FormatNumber("", "0"))
+    End Sub
+
 End Class
