@@ -57,3 +57,72 @@ INSERT INTO MsgText VALUES
   ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
   ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
   ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
+
+-- ===== Lookups, texts and rights after sign-in (J5–J10) =====
+-- Control captions: CTLB_Text_1..3 in English, traditional and simplified Chinese; an empty
+-- instance name is a form opened without a Tag.
+CREATE TABLE CtrlLbl (
+  CTLB_FormName varchar(50) NOT NULL, CTLB_InstanceName varchar(30) NOT NULL DEFAULT '', CTLB_CtrlName varchar(50) NOT NULL,
+  CTLB_Text_1 nvarchar(1000), CTLB_Text_2 nvarchar(1000), CTLB_Text_3 nvarchar(1000), CTLB_RowVersion timestamp,
+  PRIMARY KEY (CTLB_FormName, CTLB_InstanceName, CTLB_CtrlName));
+INSERT INTO CtrlLbl VALUES
+  ('frmJobOrder', '', 'btnSave', 'Save', '儲存', '保存', 1001),
+  ('frmJobOrder', '', 'lblCustomer', 'Customer', '客戶', '客户', 1002),
+  ('frmJobOrder', 'PCP', 'lblCustomer', 'Customer (PCP)', '客戶 (PCP)', '客户 (PCP)', 1003);
+
+-- Grid layouts per stored procedure and user: GSEQ_Text_1 column sequence, _2 groups, _3 sort.
+CREATE TABLE CtrlGridSeq (
+  GSEQ_SPName varchar(50) NOT NULL, GSEQ_UserID varchar(10) NOT NULL,
+  GSEQ_Text_1 nvarchar(2000), GSEQ_Text_2 nvarchar(2000), GSEQ_Text_3 nvarchar(2000), GSEQ_TimeStamp timestamp,
+  PRIMARY KEY (GSEQ_SPName, GSEQ_UserID));
+INSERT INTO CtrlGridSeq VALUES
+  ('JOMasterList', 'U001', 'PrintNum|CustCode|Qty', 'CustCode', 'PrintNum DESC', 2001),
+  ('JOMasterList', 'U002', 'PrintNum|Qty', '', 'Qty', 2002);
+
+CREATE TABLE Language (LANG_SeqNum tinyint PRIMARY KEY, LANG_Desc nvarchar(30) NOT NULL);
+INSERT INTO Language VALUES (1, 'English'), (2, '繁體中文'), (3, '简体中文');
+
+-- User names in the three languages; employees' names in the three languages.
+CREATE TABLE UserName (
+  USRN_UserCode varchar(10) PRIMARY KEY, USRN_Name_1 nvarchar(50), USRN_Name_2 nvarchar(50), USRN_Name_3 nvarchar(50));
+INSERT INTO UserName VALUES
+  ('U001', 'Alice Wong', '黃愛麗', '黄爱丽'),
+  ('U002', 'Bob Chan', '陳寶', '陈宝');
+CREATE TABLE Employee (
+  EMPL_Code varchar(10) PRIMARY KEY, EMPL_Name_1 nvarchar(50), EMPL_Name_2 nvarchar(50), EMPL_Name_3 nvarchar(50));
+INSERT INTO Employee VALUES
+  ('E1001', 'Wong Ai Lai', '黃愛麗', '黄爱丽'),
+  ('E1002', 'Chan Po', '陳寶', '陈宝');
+
+-- Access rights: the screens of the menu tree (form name and instance name, '' for no Tag), the
+-- buttons of each screen, and the buttons granted to each user.
+CREATE TABLE Tree (TREE_Code varchar(20) PRIMARY KEY, TREE_FormName varchar(50) NOT NULL, TREE_InstanceName varchar(30) NOT NULL DEFAULT '');
+INSERT INTO Tree VALUES ('JO01', 'frmJobOrder', 'PCP'), ('JO02', 'frmJobOrder', ''), ('PO01', 'frmPurchase', '');
+CREATE TABLE FunctionItem (
+  FI_TreeCode varchar(20) NOT NULL REFERENCES Tree (TREE_Code), FI_ButtonGroupID varchar(30) NOT NULL, FI_ButtonFunctionID varchar(30) NOT NULL,
+  PRIMARY KEY (FI_TreeCode, FI_ButtonGroupID, FI_ButtonFunctionID));
+INSERT INTO FunctionItem VALUES
+  ('JO01', 'grpEdit', 'btnNew'), ('JO01', 'grpEdit', 'btnSave'), ('JO01', 'grpEdit', 'btnDelete'), ('JO01', 'grpPrint', 'btnPrint'),
+  ('JO02', 'grpEdit', 'btnNew'), ('PO01', 'grpEdit', 'btnNew');
+CREATE TABLE UserFunctionItem (
+  UFI_UserCode varchar(10) NOT NULL, UFI_TreeCode varchar(20) NOT NULL, UFI_ButtonGroupID varchar(30) NOT NULL, UFI_ButtonFunctionID varchar(30) NOT NULL,
+  PRIMARY KEY (UFI_UserCode, UFI_TreeCode, UFI_ButtonGroupID, UFI_ButtonFunctionID),
+  FOREIGN KEY (UFI_TreeCode, UFI_ButtonGroupID, UFI_ButtonFunctionID) REFERENCES FunctionItem (FI_TreeCode, FI_ButtonGroupID, FI_ButtonFunctionID));
+INSERT INTO UserFunctionItem VALUES
+  ('U001', 'JO01', 'grpEdit', 'btnNew'), ('U001', 'JO01', 'grpEdit', 'btnSave'), ('U001', 'JO01', 'grpPrint', 'btnPrint'),
+  ('U001', 'PO01', 'grpEdit', 'btnNew'),
+  ('U002', 'JO01', 'grpEdit', 'btnDelete'), ('U002', 'JO02', 'grpEdit', 'btnNew');
+
+-- Versions of the front end; GetApplicationVersion answers the newest.
+CREATE TABLE AppVersion (
+  VER_Major int NOT NULL, VER_Minor int NOT NULL, VER_Build int NOT NULL, VER_Revision int NOT NULL, VER_ReleaseDate datetime,
+  PRIMARY KEY (VER_Major, VER_Minor, VER_Build, VER_Revision));
+INSERT INTO AppVersion VALUES (3, 0, 12, 7, '2025-06-01 00:00:00'), (3, 1, 4, 15, '2026-02-01 00:00:00');
+
+-- Alert messages to employees (ALMS_Receiver is an employee code).
+CREATE TABLE AlertMsg (
+  ALMS_ID int PRIMARY KEY, ALMS_Receiver varchar(10) NOT NULL, ALMS_Subject nvarchar(200), ALMS_CreatedDate datetime);
+INSERT INTO AlertMsg VALUES
+  (1, 'E1001', 'Job order J001 is late', '2026-03-01 09:00:00'),
+  (2, 'E1001', 'Purchase P007 needs approval', '2026-03-02 10:00:00'),
+  (3, 'E1002', 'Delivery D100 shipped', '2026-03-02 11:00:00');
