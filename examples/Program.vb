@@ -18,7 +18,8 @@ Module Program
         Console.WriteLine("EngCompanyName: " & Login.EngCompanyName)
         Console.WriteLine("BaseCurrency:   " & Login.BaseCurrency)
         Console.WriteLine("OverShipPct:    " & App.GetSystemPar(SystemPar.OverShipPct))
-        MsgText.Load() : Console.WriteLine("SAVEOK text:    " & MsgText.GetText("SAVEOK", "J001"))
+        MsgText.Load()
+        Console.WriteLine("SAVEOK text:    " & MsgText.GetText("SAVEOK", "J001"))
         Console.WriteLine("User U002:      " & UserName.GetUserName("U002"))
         Return 0
     End Function
