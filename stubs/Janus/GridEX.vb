@@ -1,6 +1,7 @@
 ' Stand-in for the commercial Janus GridEX control: only the members that src/App.vb calls
-' (FormattingRow4InventoryType and ParseText). Tables, rows and cells are plain holders that a
-' caller fills; a row's RowStyle keeps the style a RowLoad handler gives it.
+' (FormattingRow4InventoryType and ParseText), and GroupHeader, a row type that is no record.
+' Tables, rows and cells are plain holders that a caller fills; a row's RowStyle keeps the style a
+' RowLoad handler gives it.
 Imports System.Collections.Generic
 Imports System.Drawing
 
@@ -9,22 +10,13 @@ Namespace Janus.Windows.GridEX
     Public Enum RowType
         Record
         GroupHeader
-        GroupFooter
-        TotalRow
-        NewRecord
     End Enum
 
     Public Enum AlphaMode
-        Opaque
-        Transparent
-        UseAlpha
         UseBackColor
     End Enum
 
     Public Enum BackgroundGradientMode
-        Empty
-        Horizontal
-        Vertical
         WindowsXP
     End Enum
 
@@ -33,11 +25,6 @@ Namespace Janus.Windows.GridEX
     End Class
 
     Public Class GridEXTable
-        Public Property Key As String
-
-        Public Sub New(ByVal key As String)
-            Me.Key = key
-        End Sub
     End Class
 
     Public Class GridEXColumn

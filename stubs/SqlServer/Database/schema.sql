@@ -57,3 +57,8 @@ INSERT INTO MsgText VALUES
   ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
   ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
   ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
+
+-- ===== Files, forms, grids and the Excel import (J19, J21, J22, J23) =====
+-- The folder App.ffnServerTempPath falls back to: a real writable folder on this machine, ending
+-- in a separator because the library appends the file name directly.
+INSERT INTO SystemPar VALUES ('FileTempPath', '/tmp/', 'Folder for temporary files on the server');
