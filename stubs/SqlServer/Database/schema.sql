@@ -126,3 +126,8 @@ INSERT INTO AlertMsg VALUES
   (1, 'E1001', 'Job order J001 is late', '2026-03-01 09:00:00'),
   (2, 'E1001', 'Purchase P007 needs approval', '2026-03-02 10:00:00'),
   (3, 'E1002', 'Delivery D100 shipped', '2026-03-02 11:00:00');
+
+-- ===== Files, forms, grids and the Excel import (J19, J21, J22, J23) =====
+-- The folder App.ffnServerTempPath falls back to: a real writable folder on this machine, ending
+-- in a separator because the library appends the file name directly.
+INSERT INTO SystemPar VALUES ('FileTempPath', '/tmp/', 'Folder for temporary files on the server');
