@@ -26,8 +26,8 @@ Public Class Chronometer
     Set(ByVal Value As Decimal)
     End Set
     Get
-      ' After 10 ticks mdDuration is 1000 and this returns 10.
-      Return mdDuration / 100
+      ' After 10 ticks mdDuration is 1000 and this returns 1.
+      Return mdDuration / 1000
     End Get
   End Property
 
@@ -78,7 +78,7 @@ Public Class Chronometer
   Public Shared Function StopCount() As Decimal
     mTimer.Stop()
     mbStarted = False
-    Return (mdDuration / 100)
+    Return (mdDuration / 1000)
   End Function
 
   Public Shared Sub Benchmark(ByVal asBenchmarkItemName As String)
@@ -86,7 +86,7 @@ Public Class Chronometer
 
     ' Read before StopCount, so the message shows the count at the moment of the call. Counting
     ' does not need to have started.
-    ldDur = mdDuration / 100
+    ldDur = mdDuration / 1000
     StopCount()
     MsgBox(ldDur & " second(s) used in " & asBenchmarkItemName & ".")
   End Sub

@@ -52,12 +52,15 @@ Public Class FormTests
     <Fact>
     Public Sub ChronometerCountsUntilStoppedAndReportsIt()
         Dim loChronometer As New Chronometer()
+        Dim loWatch = Diagnostics.Stopwatch.StartNew()
         Chronometer.StartCount()
         Thread.Sleep(500)
         ' A second start is refused while counting.
         Chronometer.StartCount()
         Dim ldSeconds = Chronometer.StopCount()
+        ' It counted, in seconds: never more than the time that really passed.
         Assert.True(ldSeconds > 0)
+        Assert.True(ldSeconds <= CDec(loWatch.Elapsed.TotalSeconds))
 
         Chronometer.Benchmark("Load")
         Dim laSeen = Dialogs.All()
