@@ -2207,6 +2207,9 @@ goto_line:
     End Function
 
     Private Function GetMailIP() As String
+        ' The [Mail] Server key of ERPSP.ini, when set, names the mail server.
+        Dim lsServer As String = New IniFile(Application.StartupPath & "\ERPSP.ini").GetString("Mail", "Server", "")
+        If lsServer <> "" Then Return lsServer
         Dim strMailIP As String = ""
         Dim strCName As String
         Dim objIP As System.Net.IPAddress

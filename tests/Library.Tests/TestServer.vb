@@ -39,7 +39,7 @@ Public Module TestServer
             "LocalServer=" & lsServer, "DBName=ERP", "UID=erp", "PWD=" & asPassword,
             "PCPServer=" & lsServer, "PCPDBName=PCP", "PCPUID=erp", "PCPPWD=erp-secret",
             "StatesServer=" & lsServer, "StatesDBName=States", "StatesUID=erp", "StatesPWD=erp-secret",
-            asExtra}))
+            asExtra, "[Mail]", "Server=127.0.0.1"}))
     End Sub
 
     ''' <summary>Connects and signs in as alice of HongKong in the given language.</summary>

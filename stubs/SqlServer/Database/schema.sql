@@ -57,3 +57,42 @@ INSERT INTO MsgText VALUES
   ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
   ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
   ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
+
+-- ===== Mail through a real SMTP server on this machine (J17) =====
+-- Employees' addresses; EMPL_OperatorCode is the operator who serves the employee.
+CREATE TABLE EmailEmployee (
+  EMPL_Code varchar(10) PRIMARY KEY, EMPL_Email varchar(100), EMPL_IsFinance bit NOT NULL DEFAULT 0,
+  EMPL_OperatorCode varchar(10));
+INSERT INTO EmailEmployee VALUES
+  ('E1001', 'alice@example.test', 0, 'E2005'),
+  ('E2001', 'carol.cs@example.test', 0, NULL),
+  ('E2002', 'dave.sales@example.test', 0, NULL),
+  ('E2003', 'erin.creator@example.test', 0, NULL),
+  ('E2004', 'frank.finance@example.test', 1, NULL),
+  ('E2005', 'olivia.operator@example.test', 0, NULL),
+  ('E2006', 'gina.finance@example.test', 1, NULL),
+  ('E2007', 'mona.manager@example.test', 0, NULL);
+-- Who is alerted by mail from a form.
+CREATE TABLE EmailAlert (EA_FormName nvarchar(50) NOT NULL, EA_EmplCode varchar(10) NOT NULL, PRIMARY KEY (EA_FormName, EA_EmplCode));
+INSERT INTO EmailAlert VALUES ('frmJobOrder', 'E2001'), ('frmJobOrder', 'E2002');
+-- Jobs with their customer, CS, sales and oversea office; the offices' addresses.
+CREATE TABLE EmailJob (
+  JOM_PrintNum varchar(30) PRIMARY KEY, JOM_JobName nvarchar(100), JOM_JobNameEng nvarchar(100), JOM_CustCode varchar(10),
+  JOM_CSCode varchar(10), JOM_SalesCode varchar(10), JOM_OfficeCode varchar(10));
+INSERT INTO EmailJob VALUES
+  ('J0001', '年報', 'Annual Report', 'C001', 'E2001', 'E2002', 'US'),
+  ('J0002', '目錄', 'Catalogue', 'C002', 'E2001', 'E2007', 'UK');
+CREATE TABLE EmailOffice (OFF_Code varchar(10) PRIMARY KEY, OFF_Email varchar(100));
+INSERT INTO EmailOffice VALUES ('US', 'us.office@example.test'), ('UK', 'uk.office@example.test');
+-- Packing lists: the jobs packed and who created the list.
+CREATE TABLE EmailPackingList (PLF_ID varchar(30) NOT NULL, JOM_PrintNum varchar(30) NOT NULL, PLF_CreatedBy varchar(10), PRIMARY KEY (PLF_ID, JOM_PrintNum));
+INSERT INTO EmailPackingList VALUES ('PL001', 'J0001', 'E2003'), ('PL001', 'J0002', 'E2003');
+-- Settlement orders (main land) with their creator and customer; the customers' sales group managers.
+CREATE TABLE EmailSettlement (ORD_Num nvarchar(30) PRIMARY KEY, ORD_CreatedBy varchar(10), ORD_CustCode varchar(10));
+INSERT INTO EmailSettlement VALUES ('ST001', 'E2003', 'C001');
+CREATE TABLE EmailSalesGroupManager (SGM_CustCode varchar(10) NOT NULL, SGM_EmplCode varchar(10) NOT NULL, PRIMARY KEY (SGM_CustCode, SGM_EmplCode));
+INSERT INTO EmailSalesGroupManager VALUES ('C001', 'E2007'), ('C001', 'E2002');
+-- Mail that could not be sent (EmailErrorLog).
+CREATE TABLE EmailErrorLog (
+  EE_ID integer PRIMARY KEY AUTOINCREMENT, EE_ErrorMessage nvarchar(1000), EE_Subject nvarchar(100), EE_Body nvarchar(500),
+  EE_To nvarchar(200), EE_Date datetime);

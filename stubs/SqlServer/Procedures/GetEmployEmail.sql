@@ -1,0 +1,2 @@
+-- Stand-in procedure GetEmployEmail: the address of employee @EMPL_Code.
+SELECT EMPL_Email FROM EmailEmployee WHERE EMPL_Code = @EMPL_Code;
