@@ -4,6 +4,8 @@
 ' client connections share for the stand-in's lifetime:
 '   Database/schema.sql       creates the tables and the seed rows (SQL Server type names)
 '   Procedures/NAME.sql       the body of stored procedure NAME, parameters bound by @name
+'                             (SQLite has no IF: a select of status columns only, SP_RETURN,
+'                             SP_ERROR, SP_SUB1, SP_SUB2, that finds no row sends no result set)
 ' Usage: SqlServer [port]   (0 or none picks a free port). Prints "listening on PORT" when ready.
 Imports System.IO
 Imports System.Net

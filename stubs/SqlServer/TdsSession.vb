@@ -412,11 +412,23 @@ Public Class TdsSession
             Next
             Using reader = command.ExecuteReader()
                 Do
-                    If reader.FieldCount > 0 Then results.Add(ReadResult(reader))
+                    If reader.FieldCount > 0 Then
+                        Dim result = ReadResult(reader)
+                        If Not IsBranchNotTaken(result) Then results.Add(result)
+                    End If
                 Loop While reader.NextResult()
                 Return reader.RecordsAffected
             End Using
         End Using
+    End Function
+
+    ''' <summary>
+    ''' SQLite has no IF: a status select (only SP_RETURN, SP_ERROR, SP_SUB1, SP_SUB2 columns) that
+    ''' finds no row stands for a branch the procedure did not take, and sends no result set.
+    ''' </summary>
+    Private Shared Function IsBranchNotTaken(result As ResultSet) As Boolean
+        Return result.Rows.Count = 0 AndAlso
+            result.Names.All(Function(n) {"SP_RETURN", "SP_ERROR", "SP_SUB1", "SP_SUB2"}.Contains(n.ToUpperInvariant()))
     End Function
 
     Private Shared Function ForSqlite(value As Object) As Object

@@ -57,3 +57,31 @@ INSERT INTO MsgText VALUES
   ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
   ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
   ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
+
+-- ===== Running procedures and reporting errors (J11–J15, J2, J3) =====
+-- Released versions of the application; GetApplicationVersion answers the newest.
+CREATE TABLE ApplicationVersion (
+  VER_Major int NOT NULL, VER_Minor int NOT NULL, VER_Build int NOT NULL, VER_Revision int NOT NULL,
+  VER_ReleaseDate datetime NOT NULL);
+INSERT INTO ApplicationVersion VALUES
+  (3, 1, 40, 2, '2024-06-01 00:00:00'),
+  (3, 2, 118, 7, '2025-11-20 00:00:00');
+
+-- Errors the library writes through ErrorLogAdd when company parameter WRITEERRORLOG is 1.
+CREATE TABLE ErrorLog (
+  ERRL_UserCode varchar(10), ERRL_AppVersion varchar(15), ERRL_Provider nvarchar(100),
+  ERRL_Procedure nvarchar(100), ERRL_Message nvarchar(500), ERRL_StackTrace nvarchar(2000),
+  ERRL_LogDate datetime NOT NULL);
+
+-- Stock lots of paper items, and the quantities that material allocations (MA) take from them.
+CREATE TABLE ItemLot (
+  LOT_ItemNum varchar(20) NOT NULL, LOT_LotNum varchar(22) NOT NULL, LOT_Qty decimal(12, 2) NOT NULL,
+  PRIMARY KEY (LOT_ItemNum, LOT_LotNum));
+INSERT INTO ItemLot VALUES
+  ('P-100', 'L100-1', 500), ('P-100', 'L100-2', 200), ('P-200', 'L200-1', 100), ('P-200', 'L200-2', 60);
+CREATE TABLE MatAlloLot (
+  MAL_MANum varchar(15) NOT NULL, MAL_ItemNum varchar(20) NOT NULL, MAL_LotNum varchar(22) NOT NULL,
+  MAL_AlloQty decimal(12, 2) NOT NULL CHECK (MAL_AlloQty > 0),
+  PRIMARY KEY (MAL_MANum, MAL_ItemNum, MAL_LotNum));
+INSERT INTO MatAlloLot VALUES
+  ('MA0001', 'P-100', 'L100-1', 120), ('MA0001', 'P-100', 'L100-2', 80), ('MA0002', 'P-100', 'L100-1', 50);
