@@ -170,3 +170,23 @@ INSERT INTO EmailSalesGroupManager VALUES ('C001', 'E2007'), ('C001', 'E2002');
 CREATE TABLE EmailErrorLog (
   EE_ID integer PRIMARY KEY AUTOINCREMENT, EE_ErrorMessage nvarchar(1000), EE_Subject nvarchar(100), EE_Body nvarchar(500),
   EE_To nvarchar(200), EE_Date datetime);
+
+-- ===== Running procedures and reporting errors (J11–J15, J2, J3) =====
+-- Errors the library writes through ErrorLogAdd when company parameter WRITEERRORLOG is 1.
+CREATE TABLE ErrorLog (
+  ERRL_UserCode varchar(10), ERRL_AppVersion varchar(15), ERRL_Provider nvarchar(100),
+  ERRL_Procedure nvarchar(100), ERRL_Message nvarchar(500), ERRL_StackTrace nvarchar(2000),
+  ERRL_LogDate datetime NOT NULL);
+
+-- Stock lots of paper items, and the quantities that material allocations (MA) take from them.
+CREATE TABLE ItemLot (
+  LOT_ItemNum varchar(20) NOT NULL, LOT_LotNum varchar(22) NOT NULL, LOT_Qty decimal(12, 2) NOT NULL,
+  PRIMARY KEY (LOT_ItemNum, LOT_LotNum));
+INSERT INTO ItemLot VALUES
+  ('P-100', 'L100-1', 500), ('P-100', 'L100-2', 200), ('P-200', 'L200-1', 100), ('P-200', 'L200-2', 60);
+CREATE TABLE MatAlloLot (
+  MAL_MANum varchar(15) NOT NULL, MAL_ItemNum varchar(20) NOT NULL, MAL_LotNum varchar(22) NOT NULL,
+  MAL_AlloQty decimal(12, 2) NOT NULL CHECK (MAL_AlloQty > 0),
+  PRIMARY KEY (MAL_MANum, MAL_ItemNum, MAL_LotNum));
+INSERT INTO MatAlloLot VALUES
+  ('MA0001', 'P-100', 'L100-1', 120), ('MA0001', 'P-100', 'L100-2', 80), ('MA0002', 'P-100', 'L100-1', 50);
