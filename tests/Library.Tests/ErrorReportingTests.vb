@@ -92,6 +92,8 @@ Public Class ErrorReportingTests
         Dim loCmd = SP.MatAlloLotAdd("MA-D1", "P-200", "L200-2", "7")
         Assert.Equal("MatAlloLotAdd @MANum = N'MA-D1', @ItemNum = N'P-200', @LotNum = N'L200-2', @AlloQty = N'7'", App.GetSQLCommand(loCmd, False))
         Assert.False(File.Exists(lsLog))
+        ' Quote doubles quotes; blank text is N'' or, where allowed, NULL.
+        Assert.Equal({"N'O''Neil'", "N''", "NULL"}, {App.Quote("O'Neil"), App.Quote(" "), App.Quote(" ", True)})
 
         App.DebugMode = True
         Try
