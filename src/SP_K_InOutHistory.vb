@@ -47,7 +47,6 @@ Partial Public Module SP
             .CommandText = "InOutHistoryList4Mat"
 
             With .Parameters
-                .Add("@MatTypeCode", SqlDbType.VarChar, 10).Value = "ITM"
                 .Add("@LangSeqNum", SqlDbType.TinyInt, 1).Value = Login.LangSeqNum
                 .Add("@ItemNum", SqlDbType.VarChar, 20).Value = asItemNum
                 .Add("@MatTypeCode", SqlDbType.VarChar, 10).Value = asMatTypeCode

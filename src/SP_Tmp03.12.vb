@@ -113,7 +113,7 @@ Partial Public Module SP_Tmp03
         Dim System_Inbox As System.Data.DataSet
         System_Inbox = New CustDataSet
         Dim dr As DataRow
-        Dim drObj As Object
+        Dim drObj As DataRow
         Dim dt As New DataTable
         dt.Columns.Add("machinedo_name", System.Type.GetType("System.String"))
         dt.Columns.Add("counts", System.Type.GetType("System.Int64"))

@@ -344,12 +344,24 @@ Public Class TdsSession
             End If
             body = IO.File.ReadAllText(file)
         End If
+        ' SQL Server refuses a call that names a parameter twice (error 8143).
+        Dim repeated = parameters.GroupBy(Function(p) p.Name, StringComparer.OrdinalIgnoreCase).FirstOrDefault(Function(g) g.Count() > 1)
+        If repeated IsNot Nothing Then
+            WriteError(writer, 8143, 1, 16, "Parameter '" & repeated.Key & "' was supplied multiple times.", shortName)
+            writer.WriteBytes(DoneToken(DONEPROC, DONE_ERROR, 0))
+            Return writer.ToArray()
+        End If
 
         Try
             Execute(body, parameters, results)
         Catch ex As SqliteException
             WriteResults(writer, results, DONEINPROC)
             WriteError(writer, ErrorNumber(ex), 1, 16, ex.Message, shortName)
+            writer.WriteBytes(DoneToken(DONEPROC, DONE_ERROR, 0))
+            Return writer.ToArray()
+        Catch ex As InvalidOperationException
+            ' A parameter the procedure uses but the call left out: SQL Server's error 201.
+            WriteError(writer, 201, 4, 16, "Procedure or function '" & shortName & "' expects a parameter which was not supplied. " & ex.Message, shortName)
             writer.WriteBytes(DoneToken(DONEPROC, DONE_ERROR, 0))
             Return writer.ToArray()
         End Try
@@ -412,7 +424,7 @@ Public Class TdsSession
             Next
             Using reader = command.ExecuteReader()
                 Do
-                    If reader.FieldCount > 0 Then results.Add(ReadResult(reader))
+                    If reader.FieldCount > 0 Then results.Add(ReadResult(reader, mDatabase))
                 Loop While reader.NextResult()
                 Return reader.RecordsAffected
             End Using
@@ -427,12 +439,22 @@ Public Class TdsSession
         Return value
     End Function
 
-    Private Shared Function ReadResult(reader As SqliteDataReader) As ResultSet
+    Private Shared Function ReadResult(reader As SqliteDataReader, database As SqliteConnection) As ResultSet
         Dim result As New ResultSet
         Dim declared As New List(Of TdsType)
+        Dim schema As Data.DataTable = Nothing
         For i = 0 To reader.FieldCount - 1
             result.Names.Add(reader.GetName(i))
             Dim typeName = reader.GetDataTypeName(i)
+            ' GetDataTypeName drops "(p,s)": a decimal column takes its scale from its table's declaration.
+            If {"decimal", "numeric"}.Contains(typeName.ToLowerInvariant()) Then
+                schema = If(schema, reader.GetSchemaTable())
+                Dim origin = schema.Rows(i)
+                If TypeOf origin("BaseTableName") Is String Then
+                    SQLitePCL.raw.sqlite3_table_column_metadata(database.Handle, CStr(origin("BaseCatalogName")), CStr(origin("BaseTableName")),
+                                                                CStr(origin("BaseColumnName")), typeName, Nothing, 0, 0, 0)
+                End If
+            End If
             ' Without a declared type SQLite names the storage class in capitals.
             declared.Add(If({"INTEGER", "REAL", "TEXT", "BLOB"}.Contains(typeName), Nothing, TdsType.FromSqlName(typeName)))
         Next

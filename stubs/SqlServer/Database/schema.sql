@@ -57,3 +57,90 @@ INSERT INTO MsgText VALUES
   ('QTYOVER', 'E', 'Quantity ` exceeds the limit ~.', '數量 ` 超過上限 ~。', '数量 ` 超过上限 ~。'),
   ('DELETEQ', 'Q', 'Delete ` ?', '刪除 ` ?', '删除 ` ?'),
   ('2627', 'E', 'The record already exists.', '記錄已存在。', '记录已存在。');
+
+-- ===== Stored-procedure command builders (J16) =====
+-- Parameter lists of procedures as GetProcedure_Column reports them (position, name, type name,
+-- output flag); rows kept out of order on purpose, the procedure sorts them.
+CREATE TABLE ProcParameter (
+  PRPA_ProcName varchar(128) NOT NULL, PRPA_Position int NOT NULL, PRPA_Name varchar(128) NOT NULL,
+  PRPA_TypeName varchar(128) NOT NULL, PRPA_IsOutput int NOT NULL, PRIMARY KEY (PRPA_ProcName, PRPA_Position));
+INSERT INTO ProcParameter VALUES
+  ('GetBookPartInfo', 5, '@SODLineNum', 'UDT_LineNum', 0),
+  ('GetBookPartInfo', 1, '@BookPartCode', 'nvarchar', 1),
+  ('GetBookPartInfo', 3, '@Version', 'nvarchar', 0),
+  ('GetBookPartInfo', 2, '@G_No', 'UDT_GNo', 0),
+  ('GetBookPartInfo', 6, '@SODBLineNum', 'int', 0),
+  ('GetBookPartInfo', 4, '@SO', 'UDT_SONum', 0);
+
+-- Book parts of the book lines of sales order detail lines.
+CREATE TABLE SOBookPart (
+  SOBP_SONum varchar(15) NOT NULL, SOBP_DLineNum int NOT NULL, SOBP_BLineNum int NOT NULL,
+  SOBP_GNo nvarchar(10), SOBP_Version nvarchar(2), SOBP_BookPartCode nvarchar(10),
+  PRIMARY KEY (SOBP_SONum, SOBP_DLineNum, SOBP_BLineNum));
+INSERT INTO SOBookPart VALUES ('SO1001', 1, 1, 'G01', '01', 'COVER'), ('SO1001', 1, 2, 'G01', '01', 'TEXT');
+
+-- Material types and the in/out history of items.
+CREATE TABLE MatType (MATT_Code varchar(10) PRIMARY KEY, MATT_Desc_1 nvarchar(50), MATT_Desc_2 nvarchar(50), MATT_Desc_3 nvarchar(50));
+INSERT INTO MatType VALUES ('ITM', 'Item', '物料', '物料'), ('PAP', 'Paper', '紙張', '纸张');
+CREATE TABLE InOutHistory (
+  IOH_ID int PRIMARY KEY, IOH_MatTypeCode varchar(10) NOT NULL, IOH_ItemNum varchar(20) NOT NULL, IOH_ModelNum nvarchar(50),
+  IOH_TxDate datetime, IOH_InQty decimal(18,2), IOH_OutQty decimal(18,2));
+INSERT INTO InOutHistory VALUES
+  (1, 'PAP', 'P100', '80G', '2024-01-05 00:00:00', 500, 0),
+  (2, 'PAP', 'P100', '80G', '2024-02-01 00:00:00', 0, 120),
+  (3, 'ITM', 'P100', '80G', '2024-01-09 00:00:00', 10, 0),
+  (4, 'PAP', 'P100', '100G', '2024-03-01 00:00:00', 50, 0);
+
+-- Files of debit/credit notes; the row version is a number the stand-in sends as 8 bytes.
+CREATE TABLE DebitNoteFile (
+  DNF_RefNo nvarchar(100) NOT NULL, DNF_LineNo int NOT NULL, DNF_Desc nvarchar(250), DNF_ActionBy varchar(10),
+  DNF_RowVersion timestamp NOT NULL, PRIMARY KEY (DNF_RefNo, DNF_LineNo));
+INSERT INTO DebitNoteFile VALUES ('DN-0001', 1, 'Signed copy', 'U002', 7);
+
+-- Customer invoices receivable.
+CREATE TABLE CustAR (
+  CUAR_InvNo varchar(11) PRIMARY KEY, CUAR_InvType varchar(21), CUAR_InvDate datetime, CUAR_DueDate datetime,
+  CUAR_CustCode varchar(10), CUAR_FiscalMonth varchar(7), CUAR_Voucher varchar(10), CUAR_CurrCode varchar(3),
+  CUAR_ExchRate decimal(9,4), CUAR_Amount decimal(18,2), CUAR_UnpaidAmt decimal(18,2), CUAR_PaytermCode varchar(30),
+  CUAR_Remarks nvarchar(120));
+
+-- Credit releases of customers.
+CREATE TABLE CustCreditRelease (
+  CCR_CUST_Code varchar(30) NOT NULL, CCR_LineNo int NOT NULL, CCR_Expiry datetime, CCR_Account money,
+  CCR_ExpirySaleManager datetime, CCR_AccountSaleManager money, CCR_ExpiryFinancialManager datetime,
+  CCR_AccountFinancialManager money, CCR_ActionBy varchar(10), CCR_RowVersion timestamp,
+  PRIMARY KEY (CCR_CUST_Code, CCR_LineNo));
+INSERT INTO CustCreditRelease VALUES ('C001', 1, '2024-06-30 00:00:00', 50000, NULL, NULL, NULL, NULL, 'U002', 3);
+
+-- Work shifts.
+CREATE TABLE Shift (
+  SHFT_Code varchar(10) PRIMARY KEY, SHFT_Desc_1 nvarchar(50), SHFT_Desc_2 nvarchar(50), SHFT_Desc_3 nvarchar(50),
+  SHFT_IsSuspend bit, SHFT_ActionBy varchar(10), SHFT_RowVersion timestamp);
+
+-- Sub print numbers of job orders, which can be suspended.
+CREATE TABLE JOSubPrintNum (
+  JOS_PrintNum varchar(15) NOT NULL, JOS_SubPrintNum varchar(10) NOT NULL, JOS_IsSuspend bit NOT NULL,
+  JOS_SuspendReason nvarchar(500), JOS_SuspendBy varchar(10), PRIMARY KEY (JOS_PrintNum, JOS_SubPrintNum));
+INSERT INTO JOSubPrintNum VALUES ('J24001', 'A', 0, NULL, NULL), ('J24001', 'B', 0, NULL, NULL);
+
+-- Routing lines of job orders and the planning figures computed from them.
+CREATE TABLE JORouting (
+  JOR_PrintNum varchar(15) NOT NULL, JOR_LineNum int NOT NULL, JOR_MachineCode varchar(10), JOR_PlanDate datetime,
+  PRIMARY KEY (JOR_PrintNum, JOR_LineNum));
+INSERT INTO JORouting VALUES
+  ('J24101', 1, 'M01', '2024-05-02 00:00:00'), ('J24101', 2, 'M02', '2024-05-20 00:00:00'), ('J24101', 3, 'M01', '2024-05-11 00:00:00'),
+  ('J24102', 1, 'M03', '2024-06-01 00:00:00'),
+  ('J24103', 1, 'M02', '2024-07-15 00:00:00'), ('J24103', 2, 'M03', '2024-07-16 00:00:00');
+CREATE TABLE PrintPlan (PP_PrintNum varchar(15) PRIMARY KEY, PP_ObjectDate datetime, PP_MachineCount int);
+
+-- Detail lines of job order guides, with their audit columns.
+CREATE TABLE JOGuideDet (
+  JOGD_JOGNum nvarchar(30) NOT NULL, JOGD_LineNum int NOT NULL, JOGD_CreatedBy varchar(10), JOGD_CreatedOn datetime,
+  JOGD_LastUpdBy varchar(10), JOGD_LastUpdOn datetime, PRIMARY KEY (JOGD_JOGNum, JOGD_LineNum));
+INSERT INTO JOGuideDet VALUES
+  ('JG-001', 1, 'U001', '2024-04-01 09:30:00', 'U002', '2024-04-03 16:00:00'),
+  ('JG-001', 2, 'U002', '2024-04-02 10:00:00', NULL, NULL);
+
+-- Released versions of the application.
+CREATE TABLE AppVersion (VER_Major int, VER_Minor int, VER_Build int, VER_Revision int, VER_ReleasedOn datetime);
+INSERT INTO AppVersion VALUES (3, 1, 9, 0, '2023-11-01 00:00:00'), (3, 2, 15, 4, '2024-05-01 00:00:00');
