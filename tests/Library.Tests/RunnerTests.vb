@@ -38,7 +38,7 @@ Public Class RunnerTests
         ' L100-1 holds 500, of which MA0001 takes 120 and MA0002 50.
         Assert.Equal(330, loDS.Tables(0).Rows(0)("LOT_FreeQty"))
         Assert.Equal({120D, 80D}, loDS.Tables(1).Rows.Cast(Of DataRow).Select(Function(r) r("MAL_AlloQty")).ToArray())
-        Assert.Equal(50D, App.GetDataSet_No_Tran(SP.MatAlloLotList("MA0002", "P-100")).Tables(1).Rows(0)("MAL_AlloQty"))
+        Assert.Equal(50D, CDec(App.GetDataSet_No_Tran(SP.MatAlloLotList("MA0002", "P-100")).Tables(1).Rows(0)("MAL_AlloQty")))
 
         Dim loFilled As New CustDataSet()
         App.FillData(SP.MatAlloLotList("MA0001", "P-100"), loFilled, "Lots", "Allocations")
@@ -49,7 +49,7 @@ Public Class RunnerTests
         loFilled.MyDataRelationCollection.Add(New myDataRelation("LotAllo", "Lots", "LOT_LotNum", "Allocations", "MAL_LotNum"))
         loFilled.ApplyRelation()
         Assert.Equal({"LotAllo"}, loFilled.Relations.Cast(Of DataRelation).Select(Function(r) r.RelationName).ToArray())
-        Assert.Equal(80D, loFilled.Tables("Lots").Rows(1).GetChildRows("LotAllo").Single()("MAL_AlloQty"))
+        Assert.Equal(80D, CDec(loFilled.Tables("Lots").Rows(1).GetChildRows("LotAllo").Single()("MAL_AlloQty")))
         Assert.Empty(Dialogs.All())
     End Sub
 
