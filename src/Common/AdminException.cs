@@ -18,18 +18,18 @@ namespace Library.Common
 		/// </summary>
 		public AdminException(string message,string backUrl)
 		{			
-			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+backUrl+"&Message="+message,true);
+			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+HttpUtility.UrlEncode(backUrl)+"&Message="+HttpUtility.UrlEncode(message),true);
 		}
 
 		public AdminException(string message)
 		{			
 			// The current raw URL becomes the back target.
-			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+HttpContext.Current.Request.RawUrl+"&Message="+message,true);
+			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+HttpUtility.UrlEncode(HttpContext.Current.Request.RawUrl)+"&Message="+HttpUtility.UrlEncode(message),true);
 		}
 
 		public AdminException(string message,string backUrl,string backUrl2)
 		{			
-			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+backUrl+"&Message="+message+"&Location2="+backUrl2,true);
+			HttpContext.Current.Response.Redirect(Globals.GetWebPath(Config.AdminMessage)+"?Url="+HttpUtility.UrlEncode(backUrl)+"&Message="+HttpUtility.UrlEncode(message)+"&Location2="+HttpUtility.UrlEncode(backUrl2),true);
 		}
 	}
 }
