@@ -30,7 +30,7 @@ namespace Library.Common
          
 			// The cast drops anything below a fen, so 12.349 becomes "1234". Past long range it
 			// throws OverflowException instead.
-			str4=((long)(num*100)).ToString();   //将 num 乘 100 并转换成字符串形式
+			str4=((long)(Math.Abs(num)*100)).ToString();   //将 num 乘 100 并转换成字符串形式
 			j=str4.Length;      //找出最高位
 
 			// Fifteen digits is the longest unit string, so amounts of 10^13 yuan or more are
@@ -128,6 +128,10 @@ namespace Library.Common
 			if (num==0)
 			{
 				str5="零圆整";
+			}
+			if (num<0)
+			{
+				str5="负"+str5;
 			}
 			return str5;
 		}
