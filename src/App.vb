@@ -44,6 +44,7 @@ Public Module App
     Private osInfo As OperatingSystem
     Private mImageList As System.Windows.Forms.ImageList
     Private mErrorMsgPanel As System.Windows.Forms.StatusBarPanel
+    Private mErrorIcon As System.Drawing.Icon
     Private mToolTipPanel As System.Windows.Forms.StatusBarPanel
     Private mStatusPanel As System.Windows.Forms.StatusBarPanel
     Private mMainReference As Object
@@ -68,6 +69,7 @@ Public Module App
         End Get
         Set(ByVal Value As System.Windows.Forms.ImageList)
             mImageList = Value
+            mErrorIcon = Nothing
         End Set
     End Property
 
@@ -1577,10 +1579,10 @@ goto_line:
             oTrans.Commit()
         Catch oSqlException As SqlClient.SqlException
             ErrorHandler.ShowErrorBox(oSqlException, False)
-            oTrans.Rollback()
+            If Not oTrans Is Nothing Then oTrans.Rollback()
         Catch oException As System.Exception
             ErrorHandler.ShowErrorBox(oException, False)
-            oTrans.Rollback()
+            If Not oTrans Is Nothing Then oTrans.Rollback()
         Finally
             fsuCloseConnection()
             oDataAdapter = Nothing
@@ -1600,7 +1602,10 @@ goto_line:
             Else
                 ' ImageList must be set and hold at least thirteen images, because the icon comes
                 ' from index 12.
-                mErrorMsgPanel.Icon = System.Drawing.Icon.FromHandle(CType(mImageList.Images(12), Bitmap).GetHicon)
+                If mErrorIcon Is Nothing Then
+                    mErrorIcon = System.Drawing.Icon.FromHandle(CType(mImageList.Images(12), Bitmap).GetHicon)
+                End If
+                mErrorMsgPanel.Icon = mErrorIcon
                 mErrorMsgPanel.Text = aText
             End If
         End If
@@ -1932,7 +1937,7 @@ goto_line:
         Dim sbEmail As New System.Text.StringBuilder
         ' Each address is followed by ";", so two rows give "a;b;". sendMail treats a list holding
         ' only separators and spaces as empty.
-        If ds.Tables(0).Rows.Count > 0 Then
+        If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
             For i = 0 To ds.Tables(0).Rows.Count - 1
                 sbEmail.Append(Convert.ToString(ds.Tables(0).Rows(i)(0)))
                 sbEmail.Append(";")
@@ -2235,7 +2240,7 @@ goto_line:
     Public Function ffnGetCustCode(ByVal PrintNum As String) As String
         Dim ds As New DataSet
         ds = GetDataSet(SP_Nel.GetCustCode(PrintNum))
-        If ds.Tables(0).Rows.Count > 0 Then
+        If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
             Return Convert.ToString(ds.Tables(0).Rows(0)(0))
         End If
         Return ""
@@ -2273,7 +2278,7 @@ goto_line:
     Public Function ffnGetEmployEmail(ByVal EMPL_Code As String)
         Dim ds As New DataSet
         ds = GetDataSet(SP_Nel.GetEmployEmail(EMPL_Code))
-        If ds.Tables(0).Rows.Count > 0 Then
+        If Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
             Return Convert.ToString(ds.Tables(0).Rows(0)(0))
         End If
         Return ""
@@ -2283,7 +2288,7 @@ goto_line:
         Dim myInfo As New ProcessStartInfo
 
         myInfo.FileName = "AcroRd32.exe"
-        myInfo.Arguments = openFileName
+        myInfo.Arguments = """" & openFileName & """"
         myInfo.WorkingDirectory = "C:\Program Files\Adobe\Acrobat 7.0\Reader"
         Try
             Dim myProcess As Process = Process.Start(myInfo)
@@ -2307,7 +2312,10 @@ goto_line:
         Dim CopyFileFailMsg As String
         Dim lsDirErrMsg As String = ""
         If Not FileOperation.IsDirectoryExist(olderSavePath, lsDirErrMsg) Then
-            savePath = ffnServerTempPath()
+            Dim lsTempPath As String = ffnServerTempPath()
+            If lsTempPath <> "" Then
+                savePath = lsTempPath
+            End If
         End If
         strSourcesavePath = Convert.ToString(sourcefilePath)
         If strSourcesavePath <> "" Then
@@ -2372,11 +2380,13 @@ goto_line:
         Dim waterMark As PdfContentByte = Nothing
         Dim rect As iTextSharp.text.Rectangle = Nothing
         Dim pageCount As Integer = 0
+        Dim outStream As FileStream = Nothing
     
         Try
             reader = New PdfReader(sourceFile)
             rect = reader.GetPageSizeWithRotation(1)
-            stamper = New PdfStamper(reader, New FileStream(outputFile, FileMode.Create))
+            outStream = New FileStream(outputFile, FileMode.Create)
+            stamper = New PdfStamper(reader, outStream)
             ' The default font is Helvetica in the CP1252 encoding, not embedded, so only
             ' characters in that code page render.
             If watermarkFont Is Nothing Then
@@ -2412,6 +2422,8 @@ goto_line:
 
         Catch ex As Exception
             ' Errors are rethrown to the caller.
+            If Not reader Is Nothing Then reader.Close()
+            If Not outStream Is Nothing Then outStream.Close()
             Throw ex
         End Try
 
@@ -2447,8 +2459,8 @@ goto_line:
     Public Function ffnServerTempPath() As String
         Dim ds As DataSet
         ds = GetDataSet(SP_Nel.GetSIServerPath("FileTempPath"))
-        ' Returns Nothing when no path row exists.
-        If (ds.Tables(0).Rows.Count > 0) Then
+        ' Returns Nothing when the query fails or no path row exists.
+        If (Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0) Then
             Return Convert.ToString(ds.Tables(0).Rows(0)(0))
         End If
         ds = Nothing
@@ -2478,7 +2490,7 @@ goto_line:
 
     Public Function ffnGetCreatorEmail4PoatAndUpLoad(ByVal PackingListNum As String) As String
         Dim ds As DataSet = GetDataSet(SP_Nel.GetCreatorEmail(PackingListNum))
-        If (ds.Tables(0).Rows.Count > 0) Then
+        If (Not ds Is Nothing AndAlso ds.Tables(0).Rows.Count > 0) Then
             Return Convert.ToString(ds.Tables(0).Rows(0)(0))
         End If
         Return ""
@@ -2696,7 +2708,7 @@ goto_line:
         dtResult.PrimaryKey = columns
 
         'Now add one new column for each row in the 2nd column of the source table
-        Dim exCols As String = ""
+        Dim exCols As String = "|"
         Dim tempStr As String
 
         For Each row In dtSource.Rows
@@ -2707,7 +2719,7 @@ goto_line:
             s4 = Trim(row(dtSource.Columns(int1stCol)).ToString) 'data used as row heading
 
             ' Each distinct value adds its column only once.
-            If InStr(exCols, tempStr) = 0 Then
+            If InStr(exCols, "|" & tempStr & "|") = 0 Then
                 newCol = New DataColumn
 
                 ' SUM makes Decimal columns, and other operations take the type of the first row's
@@ -2733,7 +2745,7 @@ goto_line:
                 'Add the column to the datatable
                 dtResult.Columns.Add(newCol)
                 'remember col name to avoid duplicate
-                exCols = exCols & tempStr
+                exCols = exCols & tempStr & "|"
             End If
             'Now add new row
             Try

@@ -18,6 +18,12 @@ Public Class DataHelperTests
         Assert.Equal(0D, ldtResult.Rows.Find("B")("_Jan"))
         Assert.Equal(2D, ldtResult.Rows.Find("B")("_Feb"))
         Assert.Null(App.GenerateCrossTable(ldtSource.Clone()))
+
+        ' A value that is part of an earlier one still gets its own column.
+        Dim ldtNumbers = ldtSource.Clone()
+        ldtNumbers.Rows.Add("A", "10", 1D)
+        ldtNumbers.Rows.Add("A", "1", 4D)
+        Assert.Equal(4D, App.GenerateCrossTable(ldtNumbers).Rows.Find("A")("_1"))
     End Sub
 
     <Fact>
