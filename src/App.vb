@@ -463,6 +463,7 @@ Public Module App
                         ShowMsgBox(s_sp_error, s_sp_sub1, s_sp_sub2)
                     End If
                 Else
+                    oSqlTrans.Commit()
                     asResult = True
                 End If
             Else
@@ -1174,8 +1175,8 @@ goto_line:
 
                 With lisqlParam
 
-                    ' A parameter whose value cannot become a string, such as DBNull, is left out
-                    ' of the text instead of stopping the rendering.
+                    ' A parameter whose value cannot become a string directly, such as DBNull, is
+                    ' written in the Catch, DBNull as NULL, instead of stopping the rendering.
                     Try
 
                         If liParamCounter = 1 Then
@@ -1186,6 +1187,7 @@ goto_line:
 
                     Catch ex As System.Exception
                         'Passing through "Collections.Generic.KeyValuePair`2"
+                        lsSQLCommand = lsSQLCommand & IIf(liParamCounter = 1, " ", lsConsol) & .ParameterName & " = " & IIf(IsDBNull(.Value), "NULL", Quote(Convert.ToString(.Value)))
                     End Try
 
                 End With

@@ -251,6 +251,7 @@ Namespace Library
                     End If
                 Else
                     'return data found: set asReturnError = false
+                    loTrans.Commit()
                     asResult = True
                 End If
 
@@ -846,6 +847,7 @@ ErrorHandle:
                             lsSqlCmd = lsSqlCmd & lsFeedCRCode & .ParameterName & " = " & App.Quote(CStr(.Value), False)
                         End If
                     Catch
+                        lsSqlCmd = lsSqlCmd & IIf(liIdx = 1, " ", lsFeedCRCode) & .ParameterName & " = " & IIf(IsDBNull(.Value), "NULL", App.Quote(Convert.ToString(.Value), False))
                     End Try
 
                 End With

@@ -206,6 +206,7 @@ Public Module App4States
                         App.ShowMsgBox(lsErrNum, lsSub1, lsSub2)
                     End If
                 Else
+                    lSqlTran.Commit()
                     asResult = True
                 End If
             Else
@@ -661,8 +662,8 @@ Cleanup:
         GetSQLCommand = asqlCmd.CommandText
 
         For Each SqlPara In asqlCmd.Parameters
-            ' The count rises before the Try. If the first parameter fails to format, the next one
-            ' gets the separator instead of the space. Parameters that fail are dropped silently.
+            ' The count rises before the Try. A parameter that fails to format, such as DBNull, is
+            ' written in the Catch, DBNull as NULL.
             liCountPara += 1
             With SqlPara
                 Try
@@ -672,6 +673,7 @@ Cleanup:
                         GetSQLCommand += lsStringSplit & .ParameterName & " = " & App.Quote(.Value, False)
                     End If
                 Catch ex As Exception
+                    GetSQLCommand += IIf(liCountPara = 1, " ", lsStringSplit) & .ParameterName & " = " & IIf(IsDBNull(.Value), "NULL", App.Quote(Convert.ToString(.Value), False))
                 End Try
             End With
         Next

@@ -92,6 +92,10 @@ Public Class ErrorReportingTests
         Dim loCmd = SP.MatAlloLotAdd("MA-D1", "P-200", "L200-2", "7")
         Assert.Equal("MatAlloLotAdd @MANum = N'MA-D1', @ItemNum = N'P-200', @LotNum = N'L200-2', @AlloQty = N'7'", App.GetSQLCommand(loCmd, False))
         Assert.False(File.Exists(lsLog))
+        ' A database null is rendered as NULL, not left out.
+        Dim loNullCmd As SqlClient.SqlCommand = SP.MatAlloLotAdd("MA-D2", "P-200", "L200-2", "7")
+        loNullCmd.Parameters("@LotNum").Value = DBNull.Value
+        Assert.Equal("MatAlloLotAdd @MANum = N'MA-D2', @ItemNum = N'P-200', @LotNum = NULL, @AlloQty = N'7'", App.GetSQLCommand(loNullCmd, False))
         ' Quote doubles quotes; blank text is N'' or, where allowed, NULL.
         Assert.Equal({"N'O''Neil'", "N''", "NULL"}, {App.Quote("O'Neil"), App.Quote(" "), App.Quote(" ", True)})
 

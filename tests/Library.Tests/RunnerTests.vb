@@ -92,8 +92,11 @@ Public Class RunnerTests
         Assert.False(llResult)
         Assert.Equal("QTYOVER", loDS.Tables(0).Rows(0)("SP_ERROR"))
         Assert.Equal("Quantity 1 exceeds the limit 0.", Texts().Last())
+        ' A command that returns no result set is committed.
+        loDS = App.GetDataSetWithReturnError(New SqlCommand("INSERT INTO MatAlloLot VALUES ('MA-E5', 'P-200', 'L200-2', 1)"), llResult)
+        Assert.True(llResult)
         ' ExecuteSQL has no transaction, so MA-E2 stays; GetDataSetWithReturnError rolled MA-E4 back.
-        Assert.Equal("MA-E1=15 MA-E2=50 MA-E3=100", Allocations())
+        Assert.Equal("MA-E1=15 MA-E2=50 MA-E3=100 MA-E5=1", Allocations())
     End Sub
 
     <Fact>
