@@ -1723,7 +1723,7 @@ goto_line:
                     ElseIf loSqlReader.GetName(liIndex) = "SP_SUB2" Then
                         lsSubstitute2 = loSqlReader.GetString(liIndex)
                     ElseIf loSqlReader.GetName(liIndex) = "SP_RETURN" Then
-                        asResult = loSqlReader.GetString(liIndex)
+                        asResult = Convert.ToString(loSqlReader.GetValue(liIndex))
                     End If
                 Next
             End If

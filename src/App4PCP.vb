@@ -967,7 +967,7 @@ ErrorHandle:
                             lsSubst2 = loDataReader.GetString(liIdx)
 
                         ElseIf loDataReader.GetName(liIdx) = "SP_RETURN" Then
-                            asResult = loDataReader.GetString(liIdx)
+                            asResult = Convert.ToString(loDataReader.GetValue(liIdx))
                         End If
                     Next liIdx
                 End If

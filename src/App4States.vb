@@ -759,7 +759,7 @@ Cleanup:
             lSqlDataRdr = aSqlCmd.ExecuteReader
 
             ' Only the first row is read. GetString needs string values, so a NULL or non-string
-            ' value in these columns raises an exception and the function returns False.
+            ' value in the error columns raises an exception and the function returns False.
             If lSqlDataRdr.Read Then
                 For i = 0 To lSqlDataRdr.FieldCount - 1
 
@@ -773,7 +773,7 @@ Cleanup:
                         lsSub2 = lSqlDataRdr.GetString(i)
 
                     ElseIf lSqlDataRdr.GetName(i) = "SP_RETURN" Then
-                        asResult = lSqlDataRdr.GetString(i)
+                        asResult = Convert.ToString(lSqlDataRdr.GetValue(i))
                     End If
 
                 Next

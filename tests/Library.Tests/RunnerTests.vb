@@ -79,6 +79,9 @@ Public Class RunnerTests
             loCmd = Add("MA-E2", "L200-2", "50")
             loCmd.Connection = App.OpenConnection()
             Assert.False(App.ExecuteSQL(loCmd))
+            ' A numeric SP_RETURN comes back as its text.
+            Assert.True(App.ExecuteSQL(New SqlCommand("SELECT 7 AS SP_RETURN", loCmd.Connection), lsLeft))
+            Assert.Equal("7", lsLeft)
         Finally
             loCmd.Connection.Close()
         End Try
