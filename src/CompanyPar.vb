@@ -96,7 +96,7 @@ Public Class CompanyPar
 
                 Return (lsTemp)
             Else
-                Return asParaCode
+                Return Nothing
             End If
         End If
     End Function
