@@ -83,12 +83,12 @@ Public Class CtrlLbl
     Public Shared Function ConvertCaptionList2Array1(ByVal asCaptionList As String) As String()
         Dim lasList As String()
         Dim liInner As Integer
-        ReDim lasList(0)
+        ReDim lasList(-1)
         If Not (asCaptionList = "<EMPTY>") Then
             Dim lasTemp() As String = Split(asCaptionList, "|")
             For liInner = 0 To lasTemp.GetUpperBound(0) Step 1
-                ' Growing the array before each store keeps it one slot longer than the parts
-                ' copied so far.
+                ' Growing the array before each store makes room for exactly the part being
+                ' copied.
                 ReDim Preserve lasList(lasList.GetUpperBound(0) + 1)
                 lasList(liInner) = lasTemp(liInner)
             Next

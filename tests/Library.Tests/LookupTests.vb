@@ -101,9 +101,9 @@ Public Class LookupTests
         Assert.Equal("保存", CtrlLbl.GetCaption("frmJobOrder", "", "btnSave"))
         TestServer.SignIn(EnumLangSeq.ENG)
 
-        ' The array is one slot longer than the parts.
-        Assert.Equal({"a", "b", Nothing}, CtrlLbl.ConvertCaptionList2Array1("a|b"))
-        Assert.Equal({CStr(Nothing)}, CtrlLbl.ConvertCaptionList2Array1("<EMPTY>"))
+        ' The array holds exactly the parts; the empty marker gives none.
+        Assert.Equal({"a", "b"}, CtrlLbl.ConvertCaptionList2Array1("a|b"))
+        Assert.Empty(CtrlLbl.ConvertCaptionList2Array1("<EMPTY>"))
     End Sub
 
     <Fact>
