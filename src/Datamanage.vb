@@ -36,7 +36,7 @@ Public Class Datamanage
     End Function
     Public Sub importToServer(ByVal ExcelPath As String, ByVal ServerName As String, ByVal DBName As String, ByVal UserName As String, ByVal Password As String, ByVal InsertedTableName As String)
         Dim strConnect As String
-        Dim cn As OleDbConnection
+        Dim cn As OleDbConnection = Nothing
         Dim cmd As OleDbCommand, sqlStr As String
         Try
             strConnect = ExcelConnectionString(ExcelPath)
@@ -51,12 +51,14 @@ Public Class Datamanage
             ' Any failure, including the ']' check, is rethrown as a plain Exception whose message
             ' starts with "Error: ".
             Throw New Exception("Error: " & ex.Message)
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 
     Public Sub DeleteToServer(ByVal ExcelPath As String, ByVal ServerName As String, ByVal DBName As String, ByVal UserName As String, ByVal Password As String, ByVal InsertedTableName As String)
         Dim strConnect As String
-        Dim cn As OleDbConnection
+        Dim cn As OleDbConnection = Nothing
         Dim cmd As OleDbCommand, sqlStr As String
         Try
             ' The workbook is opened only to run the Jet statement. The DROP acts on the server
@@ -70,6 +72,8 @@ Public Class Datamanage
             cn.Close()
         Catch ex As Exception
             Throw New Exception("Error: " & ex.Message)
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
     End Sub
 End Class
