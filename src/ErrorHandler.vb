@@ -45,6 +45,7 @@ Public Module ErrorHandler
         loErrorBox.SetException = aException
         loErrorBox.IsTerminating = abIsTerminating
         loErrorBox.ShowDialog()
+        loErrorBox.Dispose()
         loErrorBox = Nothing
 
     End Sub
@@ -61,6 +62,7 @@ Public Module ErrorHandler
             loErrorBox.SetSqlException = aSqlException
             loErrorBox.IsTerminating = abIsTerminating
             loErrorBox.ShowDialog()
+            loErrorBox.Dispose()
             loErrorBox = Nothing
         Else
             If App.DebugMode = True Then
@@ -68,6 +70,7 @@ Public Module ErrorHandler
                 loErrorBox.SetSqlException = aSqlException
                 loErrorBox.IsTerminating = abIsTerminating
                 loErrorBox.ShowDialog()
+                loErrorBox.Dispose()
                 loErrorBox = Nothing
             Else
                 App.ShowMsgBox(aSqlException.Number.ToString(), "", "")
