@@ -1,6 +1,6 @@
 Namespace Library
 ''' <summary>
-''' Minimal FTP client over one socket. Its state fields are module-wide, so only one session can
+''' Minimal FTP client over one control socket. Its state fields are module-wide, so only one session can
 ''' run at a time.
 ''' </summary>
 Module FTP
@@ -30,6 +30,7 @@ Module FTP
             Obj_ClientSocket.Connect(Obj_EndPoint)
         Catch Err_Connect As Exception
             Call MsgBox("ERROR")
+            Return False
         End Try
 
         '建立連線
@@ -49,6 +50,7 @@ Module FTP
         ' below.
         If Int_Reply <> 331 And Int_Reply <> 230 Then
             Call MsgBox(Str_Reply.Substring(4))
+            Obj_ClientSocket.Close()
             Return False
         End If
 
@@ -60,6 +62,7 @@ Module FTP
             ' 202 means the server did not need the password, and it still counts as logged in.
             If Int_Reply <> 230 And Int_Reply <> 202 Then
                 Call MsgBox(Str_Reply.Substring(4))
+                Obj_ClientSocket.Close()
                 Return False
             End If
         End If
@@ -123,6 +126,22 @@ Module FTP
         Obj_ClientSocket.Send(Byte_Command, Byte_Command.Length, 0)
     End Sub
 
+    Private Function OpenDataSocket() As System.Net.Sockets.Socket
+        SendCommand("PASV")
+        Str_Reply = ServerReply(True)
+        Int_Reply = Integer.Parse(Str_Reply.Substring(0, 3))
+        If Int_Reply <> 227 Then
+            Call MsgBox(Str_Reply.Substring(4))
+            Return Nothing
+        End If
+        Dim Int_Open As Integer = Str_Reply.IndexOf("("c)
+        Dim Str_Parts As String() = Str_Reply.Substring(Int_Open + 1, Str_Reply.IndexOf(")"c) - Int_Open - 1).Split(","c)
+        Dim Int_Port As Integer = Integer.Parse(Str_Parts(4)) * 256 + Integer.Parse(Str_Parts(5))
+        Dim Obj_DataSocket As New System.Net.Sockets.Socket(System.Net.Sockets.AddressFamily.InterNetwork, System.Net.Sockets.SocketType.Stream, System.Net.Sockets.ProtocolType.Tcp)
+        Obj_DataSocket.Connect(New System.Net.IPEndPoint(System.Net.IPAddress.Parse(String.Join(".", Str_Parts, 0, 4).Trim()), Int_Port))
+        Return Obj_DataSocket
+    End Function
+
     ''' <summary>
     ''' 上傳檔案
     ''' </summary>
@@ -132,7 +151,7 @@ Module FTP
 
 
         If Not Logined() Then
-            Logined()
+            If Not Logined() Then Return
         End If
 
         Dim Fs_Local As System.IO.FileStream
@@ -147,6 +166,12 @@ Module FTP
             End If
         End If
 
+        Dim Obj_DataSocket As System.Net.Sockets.Socket = OpenDataSocket()
+        If Obj_DataSocket Is Nothing Then
+            Obj_ClientSocket.Close()
+            Return
+        End If
+
         '設定上傳檔案參數
         SendCommand("STOR " & System.IO.Path.GetFileName(Str_LocalFileName))
         Str_Reply = ServerReply(True)
@@ -155,26 +180,32 @@ Module FTP
         ' 125 and 150 mean the server is ready to receive the file.
         If Int_Reply <> 125 And Int_Reply <> 150 Then
             Call MsgBox(Str_Reply.Substring(4))
+            Obj_DataSocket.Close()
+            Obj_ClientSocket.Close()
+            Return
         End If
 
         '開檔
         Err_Upload = False
         If System.IO.File.Exists(Str_LocalFileName) Then
-            Fs_Local = New System.IO.FileStream(Str_LocalFileName, System.IO.FileMode.Open)
+            Fs_Local = New System.IO.FileStream(Str_LocalFileName, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            Try
+                '設定檔案位置
+                If Long_StartPoint <> 0 Then Fs_Local.Seek(Long_StartPoint, IO.SeekOrigin.Begin)
 
-            '設定檔案位置
-            If Long_StartPoint <> 0 Then Fs_Local.Seek(Long_StartPoint, IO.SeekOrigin.Begin)
-
-            ' The file is sent in 513-byte blocks until Read returns 0.
-            Int_Bytes = Fs_Local.Read(Byte_Buffer, 0, Byte_Buffer.Length)
-            While Int_Bytes > 0
-                Obj_ClientSocket.Send(Byte_Buffer, Int_Bytes, 0)
+                ' The file is sent in 513-byte blocks until Read returns 0.
                 Int_Bytes = Fs_Local.Read(Byte_Buffer, 0, Byte_Buffer.Length)
-            End While
-            Fs_Local.Close()
+                While Int_Bytes > 0
+                    Obj_DataSocket.Send(Byte_Buffer, Int_Bytes, 0)
+                    Int_Bytes = Fs_Local.Read(Byte_Buffer, 0, Byte_Buffer.Length)
+                End While
+            Finally
+                Fs_Local.Close()
+            End Try
         Else
             Err_Upload = True
         End If
+        Obj_DataSocket.Close()
 
         If Err_Upload = True Then Call MsgBox(Str_LocalFileName & "ERR")
 
