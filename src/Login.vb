@@ -151,11 +151,15 @@ Public Class Login
         If ldbDataSet IsNot Nothing Then
             If ldbDataSet.Tables.Count = 1 Then
                 If ldbDataSet.Tables(0).Rows.Count = 1 Then
+                    Dim lsUserID As String = ldbDataSet.Tables(0).Rows(0).Item("USRP_UserCode")
+                    Dim lsRowCompanyCode As String = ldbDataSet.Tables(0).Rows(0).Item("USRP_CompanyCode")
+                    Dim lsEmplCode As String = ldbDataSet.Tables(0).Rows(0).Item("USRP_EmplCode")
+                    Dim lsDeptCode As String = ldbDataSet.Tables(0).Rows(0).Item("USRP_DeptCode")
                     msLoginID = aLoginID
                     msPWD = aPassword
-                    msUserID = ldbDataSet.Tables(0).Rows(0).Item("USRP_UserCode")
-                    msCompanyCode = ldbDataSet.Tables(0).Rows(0).Item("USRP_CompanyCode")
-                    msEmplCode = ldbDataSet.Tables(0).Rows(0).Item("USRP_EmplCode")
+                    msUserID = lsUserID
+                    msCompanyCode = lsRowCompanyCode
+                    msEmplCode = lsEmplCode
 
                     miCompanySeqNum = aCompanySeq
                     ' Other classes read LangSeqNum, so only lookups made after this point use the
@@ -167,7 +171,7 @@ Public Class Login
                     msBig5CompanyName = Company.Name_2(miCompanySeqNum)
                     msGBCompanyName = Company.Name_3(miCompanySeqNum)
                     msBaseCurrency = Company.BaseCurrCode(miCompanySeqNum)
-                    msDepartMent = ldbDataSet.Tables(0).Rows(0).Item("USRP_DeptCode")
+                    msDepartMent = lsDeptCode
                     Select Case miLangSeqNum
                         Case EnumLangSeq.ENG
                             msLanguage = "English"
