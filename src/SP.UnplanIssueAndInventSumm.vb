@@ -269,11 +269,10 @@ Partial Public Module SP
                 ' their time parts as given.
                 .Add("@TransStartDate", SqlDbType.DateTime, 4).Value = asTranStartDate
                 .Add("@TransEndDate", SqlDbType.DateTime, 4).Value = asTranEndDate
-                ' Item numbers in this range are sent as VarChar(10), while detail saves allow 20.
-                ' A longer bound is cut to its first 10 characters before the procedure compares
-                ' it.
-                .Add("@ItemNumFrom", SqlDbType.VarChar, 10).Value = asItemNumFrom
-                .Add("@ItemNumTo", SqlDbType.VarChar, 10).Value = asItemNumTo
+                ' Item numbers in this range are sent as VarChar(20), the same size detail saves
+                ' allow.
+                .Add("@ItemNumFrom", SqlDbType.VarChar, 20).Value = asItemNumFrom
+                .Add("@ItemNumTo", SqlDbType.VarChar, 20).Value = asItemNumTo
                 .Add("@Warehouse", SqlDbType.VarChar, 10).Value = asWarehouse
                 .Add("@ItemType", SqlDbType.VarChar, 10).Value = asItemType
                 .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Login.CompanyCode
@@ -296,8 +295,8 @@ Partial Public Module SP
                 .Add("@TransStartDate", SqlDbType.DateTime, 4).Value = asTranStartDate
                 .Add("@TransEndDate", SqlDbType.DateTime, 4).Value = asTranEndDate
                 .Add("@ItemType", SqlDbType.VarChar, 10).Value = asItemType
-                .Add("@ItemNumFrom", SqlDbType.VarChar, 10).Value = asItemNumFrom
-                .Add("@ItemNumTo", SqlDbType.VarChar, 10).Value = asItemNumTo
+                .Add("@ItemNumFrom", SqlDbType.VarChar, 20).Value = asItemNumFrom
+                .Add("@ItemNumTo", SqlDbType.VarChar, 20).Value = asItemNumTo
                 .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Login.CompanyCode
             End With
         End With
@@ -320,9 +319,8 @@ Partial Public Module SP
             .CommandText = "InventSummGetOne"
 
             With .Parameters
-                ' Sized 10 here but 20 on the detail saves, so a longer item number is cut before
-                ' the lookup.
-                .Add("@ItemNum", SqlDbType.VarChar, 10).Value = asItemNum
+                ' Sized 20 here, the same as on the detail saves.
+                .Add("@ItemNum", SqlDbType.VarChar, 20).Value = asItemNum
                 .Add("@MatTypeCode", SqlDbType.VarChar, 10).Value = asMatTypeCode
                 ' TinyInt holds 0 to 255. A language sequence outside that range fails when the
                 ' command executes.
