@@ -78,10 +78,9 @@ Partial Public Module SP
         loCmd.CommandText = "Rpt_AllLotbyItem"
         With loCmd.Parameters
             .Add("@ItemType", SqlDbType.VarChar, 10).Value = asItemType
-            ' Item numbers are capped at 10 characters here, while ItemMovementSave accepts 20. A
-            ' longer item number is cut to its first 10 characters before the range is applied.
-            .Add("@Start_ItemNum", SqlDbType.VarChar, 10).Value = asFromItemNum
-            .Add("@End_ItemNum", SqlDbType.VarChar, 10).Value = asToItemNum
+            ' Item numbers are sized at 20 characters here, matching what ItemMovementSave accepts.
+            .Add("@Start_ItemNum", SqlDbType.VarChar, 20).Value = asFromItemNum
+            .Add("@End_ItemNum", SqlDbType.VarChar, 20).Value = asToItemNum
             .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Library.Login.CompanyCode
         End With
         Return loCmd
@@ -412,8 +411,8 @@ Partial Public Module SP
         loCmd.CommandText = "Rpt_SlowMoving"
         With loCmd.Parameters
             .Add("@ItemType", SqlDbType.VarChar, 10).Value = asItemType
-            .Add("@ItemNumFrom", SqlDbType.VarChar, 10).Value = asItemNumFrom
-            .Add("@ItemNumTo", SqlDbType.VarChar, 10).Value = asItemNumTo
+            .Add("@ItemNumFrom", SqlDbType.VarChar, 20).Value = asItemNumFrom
+            .Add("@ItemNumTo", SqlDbType.VarChar, 20).Value = asItemNumTo
             .Add("@InactiveSince", SqlDbType.DateTime).Value = adInactiveSince
             .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Library.Login.CompanyCode
         End With
@@ -430,8 +429,8 @@ Partial Public Module SP
         loCmd.CommandText = "Rpt_SlowMovingExport"
         With loCmd.Parameters
             .Add("@ItemType", SqlDbType.VarChar, 10).Value = asItemType
-            .Add("@ItemNumFrom", SqlDbType.VarChar, 10).Value = asItemNumFrom
-            .Add("@ItemNumTo", SqlDbType.VarChar, 10).Value = asItemNumTo
+            .Add("@ItemNumFrom", SqlDbType.VarChar, 20).Value = asItemNumFrom
+            .Add("@ItemNumTo", SqlDbType.VarChar, 20).Value = asItemNumTo
             .Add("@InactiveSince", SqlDbType.DateTime).Value = adInactiveSince
             .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Library.Login.CompanyCode
         End With
