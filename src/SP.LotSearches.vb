@@ -532,9 +532,9 @@ Partial Public Module SP
         lsLogMsg = String.Format("delete from [CtrlLbl] where [CTLB_FormName]='{0}' and [CTLB_InstanceName]='{1}' and CTLB_CtrlName='{2}';", Replace(asFormName, "'", "''"), Replace(asInstanceName, "'", "''"), Replace(asCtrlName, "'", "''"))
         LogEx.AppendInfoFile(lsLogFilePath, lsLogMsg)
         ' Worked example of the quoting: a caption Don't Save is written into the script as
-        ' 'Don''t Save'. The insert names every column explicitly, so the script only replays
+        ' N'Don''t Save'. The insert names every column explicitly, so the script only replays
         ' against a CtrlLbl table that still has these columns.
-        lsLogMsg = String.Format("insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select '{0}','{1}','{2}','{3}','{4}',N'{5}',null;", Replace(asFormName, "'", "''"), Replace(asInstanceName, "'", "''"), Replace(asCtrlName, "'", "''"), Replace(asText1, "'", "''"), Replace(asText2, "'", "''"), Replace(asText3, "'", "''"))
+        lsLogMsg = String.Format("insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select '{0}','{1}','{2}',N'{3}',N'{4}',N'{5}',null;", Replace(asFormName, "'", "''"), Replace(asInstanceName, "'", "''"), Replace(asCtrlName, "'", "''"), Replace(asText1, "'", "''"), Replace(asText2, "'", "''"), Replace(asText3, "'", "''"))
         LogEx.AppendInfoFile(lsLogFilePath, lsLogMsg)
 
         Return loCommand

@@ -96,7 +96,7 @@ Public Class BuilderTests
         Dim lsAdded = File.ReadAllText(lsFile).Substring(If(lsBefore Is Nothing, 0, lsBefore.Length))
         Assert.Equal(If(lsBefore Is Nothing, "", Environment.NewLine) &
                      "delete from [CtrlLbl] where [CTLB_FormName]='frmPack' and [CTLB_InstanceName]='Main' and CTLB_CtrlName='btnSave';" & Environment.NewLine &
-                     "insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select 'frmPack','Main','btnSave','Don''t Save','不要儲存',N'不要保存',null;",
+                     "insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select 'frmPack','Main','btnSave',N'Don''t Save',N'不要儲存',N'不要保存',null;",
                      lsAdded)
     End Sub
 
