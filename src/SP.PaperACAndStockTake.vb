@@ -454,10 +454,10 @@ Partial Public Module SP
             loPVCol.Add("@Qty", SqlDbType.Decimal, 9).Value = aoDRV("STA_Qty")
             loPVCol.Add("@UOMCode", SqlDbType.VarChar, 10).Value = aoDRV("STA_UOMCode")
             loPVCol.Add("@WarehouseCode", SqlDbType.VarChar, 10).Value = aoDRV("STA_WarehouseCode")
-            ' Declared length is 10 here but 15 in the search commands. SqlClient cuts a longer
-            ' input string to the declared size, so "A1-B2-C3-D4-E5" (14 chars) would be sent as
-            ' "A1-B2-C3-D".
-            loPVCol.Add("@WHLocation", SqlDbType.VarChar, 10).Value = aoDRV("STA_WHLocation")
+            ' Declared length is 15, as in the search commands. SqlClient cuts a longer
+            ' input string to the declared size, so a location longer than 15 chars would be
+            ' sent shortened.
+            loPVCol.Add("@WHLocation", SqlDbType.VarChar, 15).Value = aoDRV("STA_WHLocation")
             loPVCol.Add("@InventTypeCode", SqlDbType.VarChar, 10).Value = aoDRV("STA_InventTypeCode")
             loPVCol.Add("@PurchaseTypeCode", SqlDbType.VarChar, 10).Value = aoDRV("STA_PurchaseTypeCode")
             loPVCol.Add("@UnitPrice", SqlDbType.Decimal, 9).Value = aoDRV("STA_UnitPrice")
