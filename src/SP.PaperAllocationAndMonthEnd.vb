@@ -412,21 +412,27 @@ Partial Public Module SP
                 ' Scale 4 keeps four decimal places on the returned value. For example, 12.34567
                 ' comes back as 12.3457 or 12.3456, depending on how SqlClient fits it.
                 .Item("@Cost4HK").Scale = 4
+                .Item("@Cost4HK").Precision = 38
                 .Item("@Cost4HK").Direction = ParameterDirection.InputOutput
                 .Add("@Qty4HK", SqlDbType.Decimal, 9).Value = 0
                 .Item("@Qty4HK").Scale = 4
+                .Item("@Qty4HK").Precision = 38
                 .Item("@Qty4HK").Direction = ParameterDirection.InputOutput
                 .Add("@Cost4PRC", SqlDbType.Decimal, 9).Value = 0
                 .Item("@Cost4PRC").Scale = 4
+                .Item("@Cost4PRC").Precision = 38
                 .Item("@Cost4PRC").Direction = ParameterDirection.InputOutput
                 .Add("@Qty4PRC", SqlDbType.Decimal, 9).Value = 0
                 .Item("@Qty4PRC").Scale = 4
+                .Item("@Qty4PRC").Precision = 38
                 .Item("@Qty4PRC").Direction = ParameterDirection.InputOutput
                 .Add("@WastageQty", SqlDbType.Decimal, 9).Value = 0
                 .Item("@WastageQty").Scale = 4
+                .Item("@WastageQty").Precision = 38
                 .Item("@WastageQty").Direction = ParameterDirection.InputOutput
                 .Add("@RemainQty", SqlDbType.Decimal, 9).Value = 0
                 .Item("@RemainQty").Scale = 4
+                .Item("@RemainQty").Precision = 38
                 .Item("@RemainQty").Direction = ParameterDirection.InputOutput
             End With
         End With
