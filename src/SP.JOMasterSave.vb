@@ -30,7 +30,7 @@ Partial Public Module SP
 
             ' With CommandType.StoredProcedure, SqlClient matches parameters by name, so their
             ' order need not follow the procedure. A parameter change has to be made in both
-            ' overloads. They already differ in @Remark size and in @FSCType and @PapSource.
+            ' overloads.
             With .Parameters
                 .Add("@PrintNum", SqlDbType.VarChar, 15).Value = aoDRV("JOM_PrintNum")
                 ' Taken from the module's CompanyCode, not from the row, so the row's own company
@@ -76,7 +76,7 @@ Partial Public Module SP
                 .Add("@PRDCCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_PRDCCode")
                 .Add("@OverseasOfficeCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_OverseasOfficeCode")
                 ' String values longer than the parameter Size are cut to that length when sent.
-                ' Here @Remark allows 4000 characters, twice the 2000 of the other overload.
+                ' Here @Remark allows 4000 characters, as in the other overload.
                 .Add("@Remark", SqlDbType.NVarChar, 4000).Value = aoDRV("JOM_Remark")
                 .Add("@FinishRemark", SqlDbType.NVarChar, 300).Value = aoDRV("JOM_FinishRemark")
                 .Add("@PackingRemark", SqlDbType.NVarChar, 500).Value = aoDRV("JOM_PackingRemark")
@@ -118,7 +118,7 @@ Partial Public Module SP
     'this is a overloading function for saving the order becasue the username is hard coded for the cronjob to generate the print num by system
     Public Function JOMasterSave(ByVal aoDRV As System.Data.DataRowView, ByVal asSaveMode As String, ByVal CreateBy As String) As SqlCommand
         ' Same command as the first overload, except that @ActionBy comes from CreateBy instead of
-        ' UserID. The @Remark size and the missing @FSCType and @PapSource also differ.
+        ' UserID.
         Dim loCmd As New SqlCommand
         With loCmd
             .CommandType = CommandType.StoredProcedure
@@ -162,9 +162,8 @@ Partial Public Module SP
                 .Add("@ExpectedPapReceiveDate", SqlDbType.DateTime).Value = aoDRV("JOM_ExpectedPapReceiveDate")
                 .Add("@PRDCCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_PRDCCode")
                 .Add("@OverseasOfficeCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_OverseasOfficeCode")
-                ' Only 2000 characters here. A remark of 2001 to 4000 characters that the other
-                ' overload can send is cut to 2000 on this path.
-                .Add("@Remark", SqlDbType.NVarChar, 2000).Value = aoDRV("JOM_Remark")
+                ' 4000 characters here, as in the other overload.
+                .Add("@Remark", SqlDbType.NVarChar, 4000).Value = aoDRV("JOM_Remark")
                 .Add("@PackingRemark", SqlDbType.NVarChar, 500).Value = aoDRV("JOM_PackingRemark")
                 .Add("@DeliveryRemark", SqlDbType.NVarChar, 500).Value = aoDRV("JOM_DeliveryRemark")
                 .Add("@AmendReasonTypeCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_AmendReasonTypeCode")
@@ -181,15 +180,17 @@ Partial Public Module SP
                 .Add("@OrderFinDate", SqlDbType.DateTime).Value = aoDRV("JOM_OrderFinDate")
                 .Add("@ColorInspectDate", SqlDbType.DateTime).Value = aoDRV("JOM_ColorInspectDate")
                 .Add("@SalesRemark", SqlDbType.NVarChar, 2000).Value = aoDRV("JOM_SalesRemark")
-                ' @FSCType and @PapSource are not added in this overload. JOM_FSCType and
-                ' JOM_PapSource in the row are never passed from here.
+                ' @FSCType and @PapSource are passed from JOM_FSCType and JOM_PapSource in the
+                ' row, as in the first overload.
                 .Add("@StatusCode", SqlDbType.VarChar, 10).Value = aoDRV("JOM_StatusCode")
+                .Add("@FSCType", SqlDbType.Int).Value = aoDRV("JOM_FSCType")
 
                 ' CreateBy goes into a VarChar 10 parameter. A name of 11 or more characters is
                 ' cut to its first 10.
                 .Add("@ActionBy", SqlDbType.VarChar, 10).Value = CreateBy
                 .Add("@RowVersion", SqlDbType.Timestamp).Value = aoDRV("JOM_RowVersion")
                 .Add("@SaveMode", SqlDbType.Char, 10).Value = asSaveMode
+                .Add("@PapSource", SqlDbType.NVarChar, 20).Value = aoDRV("JOM_PapSource")
             End With
         End With
         Return loCmd
