@@ -318,7 +318,7 @@ Partial Public Module SP
 
         oSQLCmd = New SqlClient.SqlCommand
         oSQLCmd.CommandType = CommandType.StoredProcedure
-        oSQLCmd.CommandText = "FormeTypeListCombo"
+        oSQLCmd.CommandText = "MakeupTextListCombo"
         oParam = oSQLCmd.Parameters
         With oParam
         End With

@@ -66,6 +66,8 @@ Public Class BuilderTests
         Dim loData = App.GetDataSet(loCmd)
         Assert.Empty(Dialogs.All())
         Assert.Equal({"2024-01-05 00:00|紙張|80G|500.00|0.00", "2024-02-01 00:00|紙張|80G|0.00|120.00"}, Rows(loData.Tables(0)))
+        ' The makeup text list runs its own procedure.
+        Assert.Equal("MakeupTextListCombo", SP.MakeupTextListCombo().CommandText)
     End Sub
 
     <Fact>
