@@ -102,9 +102,9 @@ Partial Public Module SP
             loParaColl.Add("@PartText", SqlDbType.NVarChar, 50).Value = aoDRV("JOIS_PartText")
             loParaColl.Add("@FormeQty", SqlDbType.SmallInt).Value = aoDRV("JOIS_FormeQty")
             loParaColl.Add("@FormeTypeCode", SqlDbType.VarChar, 10).Value = aoDRV("JOIS_FormeTypeCode")
-            ' Sends an empty string when the column value is Nothing, so the parameter is never
-            ' left without a value.
-            If aoDRV("JOIS_MakeupCoverCode") Is Nothing Then
+            ' Sends an empty string when the column value is Nothing or database null, so the
+            ' parameter is never left without a value.
+            If aoDRV("JOIS_MakeupCoverCode") Is Nothing OrElse IsDBNull(aoDRV("JOIS_MakeupCoverCode")) Then
                 loParaColl.Add("@MakeupCoverCode", SqlDbType.VarChar, 10).Value = ""
             Else
                 loParaColl.Add("@MakeupCoverCode", SqlDbType.VarChar, 10).Value = aoDRV("JOIS_MakeupCoverCode")
