@@ -186,7 +186,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4PrintDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
@@ -202,7 +202,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4WebpressDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
@@ -218,7 +218,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4BindDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
@@ -234,7 +234,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4BindedGoodsDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
@@ -250,7 +250,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4PostpressDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
@@ -266,7 +266,7 @@ Partial Public Module SP
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PrdCert4OthersDel"
             With .Parameters
-                .Add("@PCNum", SqlDbType.NVarChar, 10).Value = asPCNum
+                .Add("@PCNum", SqlDbType.NVarChar, 30).Value = asPCNum
                 .Add("@ActionBy", SqlDbType.NVarChar, 10).Value = UserID
             End With
         End With
