@@ -477,7 +477,7 @@ Partial Public Module SP
             .CommandText = "SOMasterDel"
 
             With .Parameters
-                .Add("@SONum", SqlDbType.VarChar, 15).Value = asSONum
+                .Add("@SONum", SqlDbType.VarChar, 30).Value = asSONum
                 .Add("@ActionBy", SqlDbType.VarChar, 10).Value = UserID
             End With
         End With
