@@ -416,10 +416,10 @@ Public Module SP
             ' The argument named SOD_NUM is the value sent as @OSD_Num.
             .Parameters.Add("@OSD_Num", SqlDbType.NVarChar, 100).Value = SOD_NUM
             .Parameters.Add("@StatusCode", SqlDbType.VarChar, 10).Value = StatusCode
-            ' With Size 10, SqlClient truncates a longer SI number or print number to 10
-            ' characters before sending it. Elsewhere print numbers are sized 15 or 30.
+            ' With Size 10, SqlClient truncates a longer SI number to 10 characters before
+            ' sending it. The print number is sized 15, as it is stored.
             .Parameters.Add("@SINum", SqlDbType.VarChar, 10).Value = SINUM
-            .Parameters.Add("@PrintNum", SqlDbType.VarChar, 10).Value = PrintNum
+            .Parameters.Add("@PrintNum", SqlDbType.VarChar, 15).Value = PrintNum
             .Parameters.Add("@CreatedBy", SqlDbType.NVarChar, 100).Value = CreatedBy
             ' Both ranges are always sent, since Date cannot be Nothing. A caller that wants no
             ' limit must pass boundary dates the procedure understands.
