@@ -59,7 +59,7 @@ Partial Public Module SP
                 .Add("@SIA_Type", SqlDbType.NVarChar, 100).Value = aoDRV("SIA_Type")
                 .Add("@SIA_CompanyName", SqlDbType.NVarChar, 200).Value = aoDRV("SIA_CompanyName")
                 .Add("@SIA_CountryCode", SqlDbType.NVarChar, 100).Value = aoDRV("SIA_CountryCode")
-                .Add("@SIA_Address", SqlDbType.NVarChar, 200).Value = aoDRV("SIA_Address")
+                .Add("@SIA_Address", SqlDbType.NVarChar, 500).Value = aoDRV("SIA_Address")
                 .Add("@SIA_Contact", SqlDbType.NVarChar, 200).Value = aoDRV("SIA_Contact")
                 .Add("@SIA_TEL", SqlDbType.NVarChar, 100).Value = aoDRV("SIA_TEL")
                 .Add("@SIA_FAX", SqlDbType.NVarChar, 100).Value = aoDRV("SIA_FAX")
