@@ -434,8 +434,8 @@ Partial Public Module SP
         loPar.Item("@Container1").Direction = ParameterDirection.Output
         loPar.Add("@Container2", SqlDbType.Int).Value = 0
         loPar.Item("@Container2").Direction = ParameterDirection.Output
-        ' TinyInt holds 0 to 255, so this parameter cannot carry a value outside that range.
-        loPar.Add("@Container3", SqlDbType.TinyInt).Value = 0
+        ' Int, like the other container counts, so counts above 255 are carried whole.
+        loPar.Add("@Container3", SqlDbType.Int).Value = 0
         loPar.Item("@Container3").Direction = ParameterDirection.InputOutput
         loPar.Add("@Container4", SqlDbType.Int).Value = 0
         loPar.Item("@Container4").Direction = ParameterDirection.Output
