@@ -483,10 +483,10 @@ Partial Public Module SP
 
             With .Parameters
                 .Add("@OldIP", OldIP)
-                ' No size is given for this InputOutput string, so SqlClient sizes it from the
-                ' text passed in. A returned item number longer than OldIP may come back cut
-                ' short.
+                ' This InputOutput string is sized to the 20-character item number used elsewhere
+                ' in this file, so the returned item number is not sized from the text passed in.
                 .Item("@OldIP").Direction = ParameterDirection.InputOutput
+                .Item("@OldIP").Size = 20
                 .Add("@Height", NewHeight)
                 .Add("@Width", NewWidth)
                 .Add("@ActionBy", UserID)
