@@ -408,12 +408,12 @@ Public Module SP04
             .Add("@QTY", SqlDbType.Int).Value = IIf(IntQTY > 0, IntQTY, 0)
             ' Empty values for the unit are sent as an empty string; the text is capped at 5
             ' characters.
-            .Add("@Unit", SqlDbType.NVarChar, 5).Value = IIf(asUnit Is DBNull.Value, "", asUnit)
+            .Add("@Unit", SqlDbType.NVarChar, 5).Value = IIf(asUnit Is Nothing, "", asUnit)
             .Add("@PaperExpenses", SqlDbType.Decimal, 9).Value = adPaperExpenses
             .Add("@PrintExpenses", SqlDbType.Decimal, 9).Value = adPrintExpenses
             .Add("@FASI_Ohters", SqlDbType.Decimal, 9).Value = adFASI_Ohters
             ' The expenses text is capped at 5 characters.
-            .Add("@Expenses", SqlDbType.NVarChar, 5).Value = IIf(asExpenses Is DBNull.Value, "", asExpenses)
+            .Add("@Expenses", SqlDbType.NVarChar, 5).Value = IIf(asExpenses Is Nothing, "", asExpenses)
         End With
     End Function
 

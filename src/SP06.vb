@@ -286,7 +286,7 @@ Public Module SP06
         loPara.Add("@ExchRate", SqlDbType.Decimal, 9).Value = adExchRate
         loPara.Add("@Amount", SqlDbType.Decimal, 9).Value = adAmount
         loPara.Add("@UnpaidAmt", SqlDbType.Decimal, 9).Value = adUnpaidAmount
-        loPara.Add("@PaytermCode", SqlDbType.VarChar, 30).Value = IIf(asPaytermCode Is DBNull.Value, "", asPaytermCode)
+        loPara.Add("@PaytermCode", SqlDbType.VarChar, 30).Value = IIf(asPaytermCode Is Nothing, "", asPaytermCode)
         ' Remarks are cut to 119 characters although the parameter allows 120. For example, a
         ' 150-character remark keeps its first 119.
         loPara.Add("@Remarks", SqlDbType.NVarChar, 120).Value = asRemarks.Substring(0, IIf(asRemarks.Length >= 119, 119, asRemarks.Length))
