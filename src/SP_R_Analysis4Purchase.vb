@@ -323,7 +323,7 @@ Partial Public Module SP
         With loCommand.Parameters
             ' The company is always taken from Login.
             .Add("@CompanyCode", SqlDbType.VarChar, 10).Value = Login.CompanyCode
-            .Add("@StatusCode", SqlDbType.Char, 10).Value = DBNull.Value
+            .Add("@StatusCode", SqlDbType.Char, 10).Value = IIf(asStatusCode = "", DBNull.Value, asStatusCode)
         End With
 
         Return loCommand
