@@ -320,7 +320,7 @@ Partial Public Module SP
         loCmd.CommandType = CommandType.StoredProcedure
         loCmd.CommandText = "ProductionProgressDel"
         With loCmd.Parameters
-            .Add("@PRDPNum", SqlDbType.VarChar, 10).Value = asPRDPNum
+            .Add("@PRDPNum", SqlDbType.VarChar, 30).Value = asPRDPNum
             .Add("@ActionBy", SqlDbType.VarChar, 10).Value = UserID
         End With
         Return loCmd
@@ -336,7 +336,7 @@ Partial Public Module SP
         loCmd.CommandType = CommandType.StoredProcedure
         loCmd.CommandText = "ProductionProgressReopen"
         With loCmd.Parameters
-            .Add("@PRDPNum", SqlDbType.VarChar, 10).Value = asPRDPNum
+            .Add("@PRDPNum", SqlDbType.VarChar, 30).Value = asPRDPNum
             .Add("@ActionBy", SqlDbType.VarChar, 10).Value = UserID
         End With
         Return loCmd
