@@ -51,7 +51,7 @@ Partial Public Module SP_Tmp02
                 .Add("@Length", SqlDbType.Decimal).Value = aoDRV("Length")
                 .Add("@Width", SqlDbType.Decimal).Value = aoDRV("Width")
                 .Add("@Height", SqlDbType.Decimal).Value = aoDRV("Height")
-                .Add("@Remark", SqlDbType.Decimal).Value = aoDRV("Remark")
+                .Add("@Remark", SqlDbType.NVarChar).Value = aoDRV("Remark")
                 .Add("@NetWeight", SqlDbType.Decimal).Value = aoDRV("NetWeight")
                 .Add("@GrossWeight", SqlDbType.Decimal).Value = aoDRV("GrossWeight")
                 .Add("@Processor", SqlDbType.NVarChar).Value = aoDRV("Processor")
