@@ -383,7 +383,7 @@ Partial Public Module SP_Tmp02
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PackMasterCarRoutSave"
             With .Parameters
-                .Add("@PKNum", SqlDbType.VarChar, 10).Value = asPKNum
+                .Add("@PKNum", SqlDbType.VarChar, 30).Value = asPKNum
                 .Add("@CarRoutCode", SqlDbType.VarChar, 10).Value = asCarRoutCode
             End With
         End With
@@ -510,7 +510,7 @@ Partial Public Module SP_Tmp02
             .CommandType = CommandType.StoredProcedure
             .CommandText = "PackMasterRoutSave"
             With .Parameters
-                .Add("@PKNum", SqlDbType.VarChar, 10).Value = asPKNum
+                .Add("@PKNum", SqlDbType.VarChar, 30).Value = asPKNum
                 .Add("@RoutCode", SqlDbType.VarChar, 10).Value = asRoutCode
             End With
         End With
