@@ -68,7 +68,7 @@ Partial Public Module SP_Tmp02
                 ' when the command runs.
                 .Add("@Pallimage", SqlDbType.Binary).Value = aoDRV("PKJOM_PalImage")
                 .Add("@PalRemark", SqlDbType.NVarChar, 500).Value = aoDRV("PKJOM_PalRemark")
-                .Add("@PalCustmark", SqlDbType.NVarChar, 500).Value = aoDRV("CO")
+                .Add("@PalCustmark", SqlDbType.NVarChar, 500).Value = aoDRV("PKJOM_PalCustmark")
                 .Add("@PalIsWaitForOK", SqlDbType.Bit).Value = aoDRV("PKJOM_PalIsWaitForOK")
 
                 .Add("@OtherPalSizeLength", SqlDbType.Decimal).Value = aoDRV("PKJOM_OtherPalSizeLength")
