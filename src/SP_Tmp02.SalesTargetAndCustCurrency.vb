@@ -61,7 +61,7 @@ Partial Public Module SP_Tmp02
         ' ActionBy allows 500 characters here, while other builders declare VarChar 10 for the
         ' same Login.UserID.
         oParams.Add("@ActionBy", SqlDbType.NVarChar, 500).Value = Login.UserID
-        oParams.Add("@RowVersion", SqlDbType.Timestamp).Value = DBNull.Value
+        oParams.Add("@RowVersion", SqlDbType.Timestamp).Value = IIf(aoRowVersion Is Nothing, DBNull.Value, aoRowVersion)
         oParams.Add("@LV_DeclaratForm", SqlDbType.VarChar, 20).Value = LV_DeclaratForm
         Return oCmd
     End Function
@@ -74,7 +74,7 @@ Partial Public Module SP_Tmp02
         Dim oParams As SqlParameterCollection = oCmd.Parameters
         oParams.Add("@LVNum", SqlDbType.NVarChar, 15).Value = LVDM_LvNum
         oParams.Add("@ActionBy", SqlDbType.NVarChar, 500).Value = Login.UserID
-        oParams.Add("@RowVersion", SqlDbType.Timestamp).Value = DBNull.Value
+        oParams.Add("@RowVersion", SqlDbType.Timestamp).Value = IIf(aoRowVersion Is Nothing, DBNull.Value, aoRowVersion)
         Return oCmd
     End Function
 
