@@ -411,9 +411,11 @@ Partial Public Module SP_Tmp02
                 .Item("@Price").Direction = ParameterDirection.Output
                 LosqlCommand.Parameters("@Price").Precision = 18
                 LosqlCommand.Parameters("@Price").Scale = 2
-                ' The 100 passed here is the parameter size. Unlike @Price, no precision or scale
-                ' is set.
+                ' The 100 passed here is the parameter size. Precision and scale are set as for
+                ' @Price.
                 .Add("@Sum", SqlDbType.Decimal, 100).Value = Sum
+                LosqlCommand.Parameters("@Sum").Precision = 18
+                LosqlCommand.Parameters("@Sum").Scale = 2
                 ' Output only, like @Price, so the Sum argument is not sent. Read the returned
                 ' total from this parameter after execution.
                 .Item("@Sum").Direction = ParameterDirection.Output
