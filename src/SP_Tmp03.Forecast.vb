@@ -65,7 +65,11 @@ Partial Public Module SP_Tmp03
                 + Convert.ToInt64(IIf(Convert.ToString(dt.Rows(2).Item(3)) = "", 0, dt.Rows(2).Item(3))) _
                 + Convert.ToInt64(IIf(Convert.ToString(dt.Rows(3).Item(3)) = "", 0, dt.Rows(3).Item(3))) _
                 + Convert.ToInt64(IIf(Convert.ToString(dt.Rows(4).Item(3)) = "", 0, dt.Rows(4).Item(3)))
-                tmp.Item(4) = Convert.ToString(Convert.ToInt64((Convert.ToInt64(tmp.Item(3)) * 100) / Convert.ToInt64(tmp.Item(1)))) & "%"
+                If Convert.ToInt64(tmp.Item(1)) = 0 Then
+                    tmp.Item(4) = "N/A"
+                Else
+                    tmp.Item(4) = Convert.ToString(Convert.ToInt64((Convert.ToInt64(tmp.Item(3)) * 100) / Convert.ToInt64(tmp.Item(1)))) & "%"
+                End If
                 tmp.Item(5) = Convert.ToInt64(IIf(Convert.ToString(dt.Rows(0).Item(5)) = "", 0, dt.Rows(0).Item(5))) _
                 + Convert.ToInt64(IIf(Convert.ToString(dt.Rows(1).Item(5)) = "", 0, dt.Rows(1).Item(5))) _
                 + Convert.ToInt64(IIf(Convert.ToString(dt.Rows(2).Item(5)) = "", 0, dt.Rows(2).Item(5))) _
@@ -84,7 +88,7 @@ Partial Public Module SP_Tmp03
         For i As Integer = 0 To d2.Tables(0).Rows.Count - 1
             aa = False
             For j As Integer = 0 To d1.Tables(0).Rows.Count - 1
-                If CStr(d2.Tables(0).Rows(i).Item(0)).Trim = CStr(d1.Tables(0).Rows(j).Item(0)) Then
+                If CStr(d2.Tables(0).Rows(i).Item(0)).Trim = CStr(d1.Tables(0).Rows(j).Item(0)).Trim Then
                     aa = True
                     Exit For
                 End If
@@ -200,7 +204,7 @@ Partial Public Module SP_Tmp03
                 ' Walks backwards because the rows are still in Added state. Delete drops them
                 ' from the collection at once, which would shift the indices still to be visited.
                 For i As Integer = dt.Rows.Count - 1 To 0 Step -1
-                    If CType(dt.Rows(i).Item(0), String) = "單雙色機" Then
+                    If CType(dt.Rows(i).Item(0), String).Trim = "單雙色機" Then
                         dt.Rows(i).Item(1) = Convert.ToInt64(dt.Rows(i).Item(1)) + Convert.ToInt64(d1.Tables(0).Rows(k).Item(1))
                         dt.Rows(i).Item(2) = Convert.ToInt64(dt.Rows(i).Item(2)) + Convert.ToInt64(d1.Tables(0).Rows(k).Item(2))
                     End If
