@@ -195,7 +195,7 @@ Partial Public Module SP_Tmp03
             .CommandType = CommandType.StoredProcedure
             .CommandText = "JOQualityCertListCombo"
             With .Parameters
-                .Add("@PrintNum", SqlDbType.VarChar, 10).Value = asPrintNum
+                .Add("@PrintNum", SqlDbType.VarChar, 15).Value = asPrintNum
                 .Add("@StatusCode", SqlDbType.VarChar, 10).Value = asStatusCode
                 .Add("@LangSeqNum", SqlDbType.TinyInt).Value = Login.LangSeqNum
             End With
@@ -271,7 +271,7 @@ Partial Public Module SP_Tmp03
                 .Add("@StatusCode", SqlDbType.VarChar, 10).Value = aoDRV("JOSB_StatusCode")
 
                 .Add("@ActionBy", SqlDbType.VarChar, 10).Value = Login.UserID
-                .Add("@RowVersion", SqlDbType.Timestamp).Value = aoDRV("JOQC_RowVersion")
+                .Add("@RowVersion", SqlDbType.Timestamp).Value = aoDRV("JOSB_RowVersion")
                 .Add("@SaveMode", SqlDbType.Char, 10).Value = asSaveMode
             End With
         End With
