@@ -347,7 +347,7 @@ Partial Public Module SP_Tmp03
                 ' column named exactly UOM.
                 .Add("@UOM", SqlDbType.VarChar, 10).Value = aoDRV.Item("UOM")
                 .Add("@SuppAmount", SqlDbType.Decimal).Value = aoDRV.Item("ITMS_SuppAmount")
-                .Add("@FRNum", SqlDbType.VarChar, 10).Value = aoDRV.Item("ITMS_FailRecordNum")
+                .Add("@FRNum", SqlDbType.VarChar, 30).Value = aoDRV.Item("ITMS_FailRecordNum")
                 .Add("@SuppReason", SqlDbType.NVarChar, 1000).Value = aoDRV.Item("ITMS_SuppReason")
                 .Add("@StatusCode", SqlDbType.VarChar, 10).Value = aoDRV.Item("ITMS_StatusCode")
 
