@@ -425,7 +425,7 @@ Partial Public Module SP_Tmp03
             With .Parameters
                 .Add("@PreTCNum", SqlDbType.VarChar, 30).Value = aoDRV("PreTCNum")
                 .Add("@StartTime", SqlDbType.DateTime).Value = aoDRV("StartTime")
-                .Add("@EndTime", SqlDbType.DateTime).Value = aoDRV("StartTime")
+                .Add("@EndTime", SqlDbType.DateTime).Value = aoDRV("EndTime")
                 .Add("@TCNum", SqlDbType.VarChar, 30).Value = aoDRV("TCNum")
 
                 .Add("@NextTCNum", SqlDbType.VarChar, 30).Value = aoDRV("NextTCNum")

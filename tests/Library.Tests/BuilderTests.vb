@@ -247,6 +247,11 @@ Public Class BuilderTests
         Assert.True(App.RunSQL(SP_Tmp03.JOSubPrintNumSetSuspend(Drv("JOS_PrintNum", "J24001", "JOS_SubPrintNum", "B", "JOS_SuspendReason", "客戶暫停"))))
         Assert.Equal({"A|False||", "B|True|客戶暫停|U001"},
                      Rows(TestServer.Query("SELECT JOS_SubPrintNum, JOS_IsSuspend, JOS_SuspendReason, JOS_SuspendBy FROM JOSubPrintNum WHERE JOS_PrintNum = 'J24001' ORDER BY 1")))
+
+        ' A time-capture entry is deleted with its own end time.
+        Dim loEntry = Drv("PreTCNum", "TC1", "StartTime", #2024-03-01 08:00#, "EndTime", #2024-03-01 10:00#, "TCNum", "TC2", "NextTCNum", "TC3",
+                          "TC_ShiftCode", "A", "TC_RowVersion", DBNull.Value, "PreRowVersion", DBNull.Value, "NextRowVersion", DBNull.Value)
+        Assert.Equal(#2024-03-01 10:00#, SP_Tmp03.TimeCaptureDelete(loEntry).Parameters("@EndTime").Value)
     End Sub
 
     <Fact>
