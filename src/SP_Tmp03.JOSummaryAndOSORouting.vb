@@ -437,7 +437,7 @@ Partial Public Module SP_Tmp03
 		loPara.Add("@ExpRtnDate", SqlDbType.DateTime).Value = CDate(asExpRtnDate)
 		loPara.Add("@NotifyDate", SqlDbType.DateTime).Value = CDate(asNotifyDate)
 		loPara.Add("@ActionBy", SqlDbType.VarChar, 10).Value = UserID
-		loPara.Add("@RowVersion", SqlDbType.Timestamp).Value = DBNull.Value
+		loPara.Add("@RowVersion", SqlDbType.Timestamp).Value = aoRowVersion
 		loPara = Nothing
 		Return loCmd
 	End Function
