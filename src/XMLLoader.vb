@@ -73,36 +73,51 @@ Public Class XMLLoader
         Select Case asXMLLoaderType
 
             Case "CtrlLbl"
-                loWriter = New StreamWriter(Application.StartupPath & "\CtrlLbl.xml")
                 loDataSet = App.GetDataSet(SP.CtrlLblList)
-                ' WriteSchema must match the ReadSchema mode used by Load, or the data reads back
-                ' without its column types.
-                loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
-                loWriter.Close()
+                loWriter = New StreamWriter(Application.StartupPath & "\CtrlLbl.xml")
+                Try
+                    ' WriteSchema must match the ReadSchema mode used by Load, or the data reads back
+                    ' without its column types.
+                    loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
+                Finally
+                    loWriter.Close()
+                End Try
 
             Case "MsgText"
-                loWriter = New StreamWriter(Application.StartupPath & "\MsgText.xml")
                 loDataSet = App.GetDataSet(SP.MsgTextGetAll)
-                loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
-                loWriter.Close()
+                loWriter = New StreamWriter(Application.StartupPath & "\MsgText.xml")
+                Try
+                    loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
+                Finally
+                    loWriter.Close()
+                End Try
 
             Case "Company"
-                loWriter = New StreamWriter(Application.StartupPath & "\Company.xml")
                 loDataSet = App.GetDataSet(SP.CompanyList)
-                loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
-                loWriter.Close()
+                loWriter = New StreamWriter(Application.StartupPath & "\Company.xml")
+                Try
+                    loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
+                Finally
+                    loWriter.Close()
+                End Try
 
             Case "Language"
-                loWriter = New StreamWriter(Application.StartupPath & "\Language.xml")
                 loDataSet = App.GetDataSet(SP.LanguageListCombo())
-                loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
-                loWriter.Close()
+                loWriter = New StreamWriter(Application.StartupPath & "\Language.xml")
+                Try
+                    loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
+                Finally
+                    loWriter.Close()
+                End Try
 
             Case "CtrlGridSeq"
-                loWriter = New StreamWriter(Application.StartupPath & "\CtrlGridSeq.xml")
                 loDataSet = App.GetDataSet(SP.CtrlGridLblSeq())
-                loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
-                loWriter.Close()
+                loWriter = New StreamWriter(Application.StartupPath & "\CtrlGridSeq.xml")
+                Try
+                    loDataSet.WriteXml(loWriter, XmlWriteMode.WriteSchema)
+                Finally
+                    loWriter.Close()
+                End Try
         End Select
 
         loDataSet = Nothing
