@@ -206,6 +206,7 @@ Public Module App4States
                         App.ShowMsgBox(lsErrNum, lsSub1, lsSub2)
                     End If
                 Else
+                    lSqlTran.Commit()
                     asResult = True
                 End If
             Else
@@ -661,8 +662,8 @@ Cleanup:
         GetSQLCommand = asqlCmd.CommandText
 
         For Each SqlPara In asqlCmd.Parameters
-            ' The count rises before the Try. If the first parameter fails to format, the next one
-            ' gets the separator instead of the space. Parameters that fail are dropped silently.
+            ' The count rises before the Try. A parameter that fails to format, such as DBNull, is
+            ' written in the Catch, DBNull as NULL.
             liCountPara += 1
             With SqlPara
                 Try
@@ -672,6 +673,7 @@ Cleanup:
                         GetSQLCommand += lsStringSplit & .ParameterName & " = " & App.Quote(.Value, False)
                     End If
                 Catch ex As Exception
+                    GetSQLCommand += IIf(liCountPara = 1, " ", lsStringSplit) & .ParameterName & " = " & IIf(IsDBNull(.Value), "NULL", App.Quote(Convert.ToString(.Value), False))
                 End Try
             End With
         Next
@@ -757,7 +759,7 @@ Cleanup:
             lSqlDataRdr = aSqlCmd.ExecuteReader
 
             ' Only the first row is read. GetString needs string values, so a NULL or non-string
-            ' value in these columns raises an exception and the function returns False.
+            ' value in the error columns raises an exception and the function returns False.
             If lSqlDataRdr.Read Then
                 For i = 0 To lSqlDataRdr.FieldCount - 1
 
@@ -771,7 +773,7 @@ Cleanup:
                         lsSub2 = lSqlDataRdr.GetString(i)
 
                     ElseIf lSqlDataRdr.GetName(i) = "SP_RETURN" Then
-                        asResult = lSqlDataRdr.GetString(i)
+                        asResult = Convert.ToString(lSqlDataRdr.GetValue(i))
                     End If
 
                 Next

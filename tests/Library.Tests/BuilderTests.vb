@@ -66,6 +66,8 @@ Public Class BuilderTests
         Dim loData = App.GetDataSet(loCmd)
         Assert.Empty(Dialogs.All())
         Assert.Equal({"2024-01-05 00:00|紙張|80G|500.00|0.00", "2024-02-01 00:00|紙張|80G|0.00|120.00"}, Rows(loData.Tables(0)))
+        ' The makeup text list runs its own procedure.
+        Assert.Equal("MakeupTextListCombo", SP.MakeupTextListCombo().CommandText)
     End Sub
 
     <Fact>
@@ -96,7 +98,7 @@ Public Class BuilderTests
         Dim lsAdded = File.ReadAllText(lsFile).Substring(If(lsBefore Is Nothing, 0, lsBefore.Length))
         Assert.Equal(If(lsBefore Is Nothing, "", Environment.NewLine) &
                      "delete from [CtrlLbl] where [CTLB_FormName]='frmPack' and [CTLB_InstanceName]='Main' and CTLB_CtrlName='btnSave';" & Environment.NewLine &
-                     "insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select 'frmPack','Main','btnSave','Don''t Save','不要儲存',N'不要保存',null;",
+                     "insert into [CtrlLbl]([CTLB_FormName],[CTLB_InstanceName],[CTLB_CtrlName],[CTLB_Text_1],[CTLB_Text_2],[CTLB_Text_3],[CTLB_RowVersion]) select 'frmPack','Main','btnSave',N'Don''t Save',N'不要儲存',N'不要保存',null;",
                      lsAdded)
     End Sub
 
@@ -245,6 +247,11 @@ Public Class BuilderTests
         Assert.True(App.RunSQL(SP_Tmp03.JOSubPrintNumSetSuspend(Drv("JOS_PrintNum", "J24001", "JOS_SubPrintNum", "B", "JOS_SuspendReason", "客戶暫停"))))
         Assert.Equal({"A|False||", "B|True|客戶暫停|U001"},
                      Rows(TestServer.Query("SELECT JOS_SubPrintNum, JOS_IsSuspend, JOS_SuspendReason, JOS_SuspendBy FROM JOSubPrintNum WHERE JOS_PrintNum = 'J24001' ORDER BY 1")))
+
+        ' A time-capture entry is deleted with its own end time.
+        Dim loEntry = Drv("PreTCNum", "TC1", "StartTime", #2024-03-01 08:00#, "EndTime", #2024-03-01 10:00#, "TCNum", "TC2", "NextTCNum", "TC3",
+                          "TC_ShiftCode", "A", "TC_RowVersion", DBNull.Value, "PreRowVersion", DBNull.Value, "NextRowVersion", DBNull.Value)
+        Assert.Equal(#2024-03-01 10:00#, SP_Tmp03.TimeCaptureDelete(loEntry).Parameters("@EndTime").Value)
     End Sub
 
     <Fact>
