@@ -821,7 +821,7 @@ ErrorHandle:
             ' difference - 1 is the position of the last system-menu item, which the call below
             ' removes.
             difference = App.GetMenuItemCount(hWndMenu)
-            App.RemoveMenu(hWndMenu, difference - 1, 1026) 'this code remove the close button from the system menu
+            App.RemoveMenu(hWndMenu, difference - 1, App.MF_BYPOSITION Or App.MF_DISABLED) 'this code remove the close button from the system menu
             App.DrawMenuBar(aoForm.Handle.ToInt32())   'this code have been writen for re painting the form to hide the menu item
         End Sub 'DisableWinFormClose
 

@@ -642,7 +642,7 @@ Cleanup:
         Dim liItemCount As Integer = App.GetMenuItemCount(lnSysMenu)
         ' Removes the last item of the system menu by its zero-based position, which is count
         ' minus 1. DrawMenuBar makes the change visible at once.
-        App.RemoveMenu(lnSysMenu, liItemCount - 1, 1026)
+        App.RemoveMenu(lnSysMenu, liItemCount - 1, App.MF_BYPOSITION Or App.MF_DISABLED)
         App.DrawMenuBar(aoForm.Handle.ToInt32)
     End Sub
 
