@@ -14,8 +14,9 @@ Module FTP
     Dim ASCII As System.Text.Encoding = System.Text.Encoding.ASCII
     Private Obj_ClientSocket As System.Net.Sockets.Socket
     Dim Str_Domain As String = "files.uploads.example"
-    Dim Str_User As String = "ftpuser"
-    Dim Str_Password As String = "YOUR_FTP_PASSWORD"
+    ' The account comes from the UID and PWD keys of the [FTP] section of ERPSP.ini.
+    Dim Str_User As String = New IniFile(Application.StartupPath & "\ERPSP.ini").GetString("FTP", "UID", String.Empty)
+    Dim Str_Password As String = New IniFile(Application.StartupPath & "\ERPSP.ini").GetString("FTP", "PWD", String.Empty)
     Dim Int_RemotePort As Integer = 21
     Dim Int_Reply, Int_Bytes As Integer
     Dim Str_Message, Str_Reply As String
