@@ -39,9 +39,14 @@ Public Class Chronometer
     mdDuration = CDec(CDbl(mdDuration) + mTimer.Interval)
   End Sub
 
+  ''' <summary>
+  ''' The first instance makes the shared timer; later ones leave it, and a running count, as they are.
+  ''' </summary>
   Public Sub New()
-    mTimer = New System.Timers.Timer
-    mTimer.Interval = 100
+    If mTimer Is Nothing Then
+      mTimer = New System.Timers.Timer
+      mTimer.Interval = 100
+    End If
   End Sub
 
   '''---------------------------------------------------------------------------

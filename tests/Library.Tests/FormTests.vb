@@ -54,6 +54,8 @@ Public Class FormTests
         Dim loChronometer As New Chronometer()
         Dim loWatch = Diagnostics.Stopwatch.StartNew()
         Chronometer.StartCount()
+        ' Another instance shares the running count and leaves it counting.
+        Dim loSecond As New Chronometer()
         Thread.Sleep(500)
         ' A second start is refused while counting.
         Chronometer.StartCount()
