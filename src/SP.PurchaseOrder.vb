@@ -315,7 +315,7 @@ Partial Public Module SP
                                             ByVal aiPAVP_ItemNum As String) As SqlClient.SqlCommand
         Dim loCmd As New SqlClient.SqlCommand()
         loCmd.CommandType = CommandType.StoredProcedure
-        loCmd.CommandText = "PaperByVendorGetPricet"
+        loCmd.CommandText = "PaperByVendorGetPrice"
         With loCmd.Parameters
             .Add("@POD_Num", SqlDbType.VarChar, 15).Value = asPOD_Num
             .Add("@PAVP_ItemNum", SqlDbType.VarChar, 15).Value = aiPAVP_ItemNum

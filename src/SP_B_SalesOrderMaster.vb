@@ -28,10 +28,8 @@ Partial Public Module SP
                 .Add("@IsPotentialOrder", SqlDbType.Bit).Value = IIf(aoDRV("SOM_IsPotentialOrder") Is DBNull.Value, 0, aoDRV("SOM_IsPotentialOrder"))
                 .Add("@PrintName", SqlDbType.NVarChar, 200).Value = aoDRV("SOM_PrintName")
 
-                ' This overwrites the caller's row, so after every save the alternate print name
-                ' equals the print name, and any alternate name the user entered is lost. It also
-                ' marks the row as changed.
-                aoDRV("SOM_AltPrintName") = aoDRV("SOM_PrintName")
+                ' An alternate print name left empty takes the print name, in the caller's row too.
+                If Convert.ToString(aoDRV("SOM_AltPrintName")) = "" Then aoDRV("SOM_AltPrintName") = aoDRV("SOM_PrintName")
                 .Add("@AltPrintName", SqlDbType.NVarChar, 200).Value = aoDRV("SOM_AltPrintName")
                 .Add("@BookTypeCode", SqlDbType.VarChar, 10).Value = aoDRV("SOM_BookTypeCode")
                 .Add("@SalesmanCode", SqlDbType.VarChar, 10).Value = aoDRV("SOM_SalesmanCode")

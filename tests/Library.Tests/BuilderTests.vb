@@ -66,8 +66,20 @@ Public Class BuilderTests
         Dim loData = App.GetDataSet(loCmd)
         Assert.Empty(Dialogs.All())
         Assert.Equal({"2024-01-05 00:00|紙張|80G|500.00|0.00", "2024-02-01 00:00|紙張|80G|0.00|120.00"}, Rows(loData.Tables(0)))
-        ' The makeup text list runs its own procedure.
+        ' The makeup text list and the paper price look-up run their own procedures.
         Assert.Equal("MakeupTextListCombo", SP.MakeupTextListCombo().CommandText)
+        Assert.Equal("PaperByVendorGetPrice", SP.PaperByVendorGetPrice("PO-01", "P100").CommandText)
+
+        ' A sales order keeps the alternate print name entered; one left empty takes the print name.
+        Dim laOrder = ("OrderNum OrderDate IsPotentialOrder BookTypeCode SalesmanCode CSCode SalesOfficeCode SalesGroupCode ProductCode QTNum CustPONum ContractNum " &
+                       "CustCode CustContactPerson CustContactEmail IsSendEmail QTCoef PriceTermCode PaymentTermCode PaymentTermDetail SettlementCurrency " &
+                       "IsTaxIncluded TaxRate PaperCostPercent TransportCostPercent WorkerPricePercent Remark StatusCode CustType PapSource QuotExchRate RowVersion").Split(" "c)
+        For Each loAlt In {CObj("年報"), CObj(DBNull.Value)}
+            Dim loOrder = Drv(laOrder.SelectMany(Function(n) New Object() {"SOM_" & n, DBNull.Value}).Concat({"SOM_PrintName", "Annual Report", "SOM_AltPrintName", loAlt}).ToArray())
+            Dim loExpected = If(TypeOf loAlt Is DBNull, "Annual Report", loAlt)
+            Assert.Equal(loExpected, SP.SOMasterSave(loOrder, "ADD").Parameters("@AltPrintName").Value)
+            Assert.Equal(loExpected, loOrder("SOM_AltPrintName"))
+        Next
     End Sub
 
     <Fact>
